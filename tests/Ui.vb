@@ -1,0 +1,142 @@
+Imports System.Collections.Concurrent
+Imports System.IO
+Imports System.Threading
+
+''' <summary>
+''' Runs every test body on one UI thread (the program's default form instances belong to the
+''' thread that made them), answers the modal dialogs the program opens on the way, and gives each
+''' test a fresh APPDATA folder holding the installed data folder.
+''' </summary>
+Public Module Ui
+    Private ReadOnly work As New BlockingCollection(Of Action)
+    Private uiThread As Thread
+
+    ''' <summary>
+    ''' The dialogs that came up while the last body ran, as "Title: message".
+    ''' </summary>
+    Public Dialogs As New List(Of String)
+    ''' <summary>
+    ''' Picks the button to press in a dialog by its text; "" closes the dialog instead.
+    ''' </summary>
+    Public Answer As Func(Of String, String) = Function(d) ""
+
+    Public Sub Run(ByVal body As Action)
+        If uiThread Is Nothing Then
+            uiThread = New Thread(Sub()
+                                      For Each item As Action In work.GetConsumingEnumerable()
+                                          item.Invoke()
+                                      Next
+                                  End Sub)
+            uiThread.SetApartmentState(ApartmentState.STA)
+            uiThread.IsBackground = True
+            uiThread.Start()
+        End If
+        Dialogs.Clear()
+        Dim failure As Exception = Nothing
+        Using done As New ManualResetEventSlim()
+            work.Add(Sub()
+                         Dim watcher As New Windows.Forms.Timer With {.Interval = 50}
+                         AddHandler watcher.Tick, AddressOf Watch
+                         watcher.Start()
+                         Try
+                             body()
+                             Pump(200)
+                         Catch ex As Exception
+                             failure = ex
+                         Finally
+                             watcher.Stop()
+                             watcher.Dispose()
+                             done.Set()
+                         End Try
+                     End Sub)
+            done.Wait()
+        End Using
+        If failure IsNot Nothing Then Throw New Exception("on the UI thread: " & failure.ToString(), failure)
+    End Sub
+
+    ''' <summary>
+    ''' Lets the UI thread handle its messages for the given time.
+    ''' </summary>
+    Public Sub Pump(ByVal milliseconds As Integer)
+        Dim until As Date = Now.AddMilliseconds(milliseconds)
+        Do
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop While Now < until
+    End Sub
+
+    ''' <summary>
+    ''' Pumps until the condition holds or the time is up.
+    ''' </summary>
+    Public Function WaitFor(ByVal condition As Func(Of Boolean), ByVal milliseconds As Integer) As Boolean
+        Dim until As Date = Now.AddMilliseconds(milliseconds)
+        Do
+            If condition() Then Return True
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop While Now < until
+        Return condition()
+    End Function
+
+    Private Sub Watch(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Modal OrElse Not f.Visible OrElse f.Tag Is "answered" Then Continue For
+            f.Tag = "answered"
+            Dim message = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim text As String = f.Text & ": " & If(message Is Nothing, f.Name, CStr(message.GetValue(f)))
+            Dialogs.Add(text)
+            Dim pick As String = Answer(text)
+            Dim button = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = pick)
+            If button IsNot Nothing Then
+                button.PerformClick()
+            Else
+                f.Close()
+            End If
+        Next
+    End Sub
+
+    Public Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
+
+    ''' <summary>
+    ''' Points the program's APPDATA (HKCU\Volatile Environment) at a new folder holding a copy of
+    ''' the installed data folder, with DefDir set to an existing data folder; returns that copy.
+    ''' </summary>
+    Public Function FreshAppData() As String
+        Dim key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Volatile Environment")
+        If installed Is Nothing Then
+            installed = CStr(key.GetValue("APPDATA"))
+            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Volatile Environment").SetValue("APPDATA", installed)
+        End If
+        Dim root As String = Path.Combine(Path.GetTempPath(), "spvb-" & Guid.NewGuid().ToString("N"))
+        Dim source As String = Directory.GetDirectories(installed).Single(Function(d) File.Exists(Path.Combine(d, "GPS.INI")))
+        Dim copy As String = Path.Combine(root, Path.GetFileName(source))
+        CopyTree(source, copy)
+        Directory.CreateDirectory(Path.Combine(root, "Data"))
+        SetIni(copy, "GPS.INI", "DefDir", Path.Combine(root, "Data"))
+        key.SetValue("APPDATA", root)
+        Return copy
+    End Function
+    Private installed As String
+
+    Public Sub CopyTree(ByVal source As String, ByVal target As String)
+        Directory.CreateDirectory(target)
+        For Each f In Directory.GetFiles(source)
+            File.Copy(f, Path.Combine(target, Path.GetFileName(f)), True)
+        Next
+        For Each d In Directory.GetDirectories(source)
+            CopyTree(d, Path.Combine(target, Path.GetFileName(d)))
+        Next
+    End Sub
+
+    Public Sub SetIni(ByVal folder As String, ByVal file As String, ByVal key As String, ByVal value As String)
+        Dim p As String = Path.Combine(folder, file)
+        Dim lines = IO.File.ReadAllLines(p).Select(Function(l) If(l.StartsWith(key & "="), key & "=" & value, l))
+        IO.File.WriteAllLines(p, lines)
+    End Sub
+
+    Public Function GetIni(ByVal path As String, ByVal key As String) As String
+        Return IO.File.ReadAllLines(path).Where(Function(l) l.StartsWith(key & "=")).Select(Function(l) l.Substring(key.Length + 1)).FirstOrDefault()
+    End Function
+End Module
