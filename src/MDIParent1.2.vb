@@ -38,11 +38,11 @@ Partial Public Class MDIParent1
         End If
     End Sub
 
-    Private Sub ToolBarToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ToolBarToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolBarToolStripMenuItem.Click
         Me.ToolStrip.Visible = Me.ToolBarToolStripMenuItem.Checked
     End Sub
 
-    Private Sub StatusBarToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub StatusBarToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles StatusBarToolStripMenuItem.Click
         Me.StatusStrip.Visible = Me.StatusBarToolStripMenuItem.Checked
     End Sub
 
@@ -75,7 +75,7 @@ Partial Public Class MDIParent1
     ''' the folder, project, INI file and map database are created before the menus and run button
     ''' are reset.
     ''' </summary>
-    Private Sub NewToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub NewToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles NewToolStripMenuItem1.Click
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
         ' The new project starts from its first database and record with zero distance, and the
         ' next resize is treated as the first one.

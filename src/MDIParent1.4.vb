@@ -566,7 +566,7 @@ SerialPortError:
     ''' <summary>
     ''' Main Open Project Place Dir ***.gpx file
     ''' </summary>
-    Private Sub OpenAnalProjectToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenAnalProjectToolStripMenuItem.Click
+    Private Sub OpenAnalProjectToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenAnalProjectToolStripMenuItem.Click, OpenToolStripButton.Click
 
         ' These resets run before the dialog, so cancelling it still leaves DrawingObj, FirstDB
         ' and the Run button reset.

@@ -497,7 +497,7 @@ PortError:
         MsgBox("Port not enabled", MsgBoxStyle.Critical, "GeoPointerX ®")
     End Sub
 
-    Private Sub objParser_OnComStatus(ByVal objComStatus As GpsToolsNET.ComStatus)
+    Private Sub objParser_OnComStatus(ByVal objComStatus As GpsToolsNET.ComStatus) Handles objParser.OnComStatus
         On Error GoTo Errhand:
         ' determine if a NMEA package has been transfered
         If (objComStatus.ValidNmea) Then
@@ -637,7 +637,7 @@ Errhand:
         DoPictur = True
     End Sub
 
-    Private Sub objParser_OnGpsFix(ByVal objFix As GpsToolsNET.GpsFix)
+    Private Sub objParser_OnGpsFix(ByVal objFix As GpsToolsNET.GpsFix) Handles objParser.OnGpsFix
         Dim deg2 As Integer = 0
         Dim min2 As Single = 0
         Dim sec2 As Single = 0

@@ -6,7 +6,7 @@ Imports GpsToolsNET
 Partial Public Class MDIParent1
     Inherits System.Windows.Forms.Form
 
-    Private Sub objParser_OnMovement(ByVal objMove As GpsToolsNET.Movement)
+    Private Sub objParser_OnMovement(ByVal objMove As GpsToolsNET.Movement) Handles objParser.OnMovement
         Dim tempSpeed As Single
         On Error GoTo m
 
@@ -49,11 +49,11 @@ m:
         GPSConnected = False
     End Sub
 
-    Private Sub objParser_OnQuality(ByVal Param As GpsToolsNET.Quality)
+    Private Sub objParser_OnQuality(ByVal Param As GpsToolsNET.Quality) Handles objParser.OnQuality
         ' Get GPS quality information
     End Sub
 
-    Private Sub objParser_OnSatellites(ByVal objSatellites As GpsToolsNET.Satellites)
+    Private Sub objParser_OnSatellites(ByVal objSatellites As GpsToolsNET.Satellites) Handles objParser.OnSatellites
         ' Get Satellite information
         Dim Index As Short
         Dim objSatellite As Satellite
@@ -349,7 +349,7 @@ ErrorHandler:
         frm.Show()
     End Sub
 
-    Private Sub mnuObject_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuObject_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuObject.Click
         If Not Mettning Then
             Mettning = True
             DistansIndex = 0
@@ -362,7 +362,7 @@ ErrorHandler:
         End If
     End Sub
 
-    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' The timer is stopped before MsgBox, because the message box keeps the message loop
         ' running and further ticks would open more boxes.
         Timer1.Enabled = False
@@ -447,7 +447,7 @@ ErrorHandler:
         AddObject()
     End Sub
 
-    Private Sub MapToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MapToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MapToolStripMenuItem.Click
         Carta.PrintMap()
     End Sub
 
@@ -590,12 +590,12 @@ ErrorHandler:
     Private Sub HTMLReportToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub DataTabelToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DataTabelToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataTabelToolStripMenuItem.Click
         CreateReport = 1
         ReportTabel.ShowDialog()
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' The point is saved before the grid and map refresh, so both show the new row.
         If TimeMetr = 2 Then startD = True
         If UsCamera = 1 Then Save_Picture()
@@ -620,7 +620,8 @@ ErrorHandler:
     Private Sub ToolStripButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub PhotoToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PhotoToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PhotoToolStripMenuItem.Click
+        PictureShow.PrintPhoto()
     End Sub
 
     Private Sub AddObjectToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -668,11 +669,11 @@ ErrorHandler:
     Private Sub AddMapLibToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub SettingsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SettingsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SettingsToolStripMenuItem.Click
         Start.ShowDialog()
     End Sub
 
-    Private Sub ProjectSettingsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ProjectSettingsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ProjectSettingsToolStripMenuItem.Click
         If ProjectFolder = "" Then
             MsgBox("Create/Open Project", MsgBoxStyle.Critical, "GeoPointerX ®")
             Exit Sub
@@ -680,7 +681,7 @@ ErrorHandler:
         FileOptions.ShowDialog()
     End Sub
 
-    Private Sub AddMapLibraryToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AddMapLibraryToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddMapLibraryToolStripMenuItem.Click
         AddMapLibraryNu()
     End Sub
 
@@ -692,7 +693,7 @@ ErrorHandler:
         frm.Show()
     End Sub
 
-    Private Sub AddMapToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AddMapToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddMapToolStripMenuItem.Click
         Dim frm As New Form
         If ProjectFolder = "" Then
             MsgBox("Create/Open Project", MsgBoxStyle.Critical, "GeoPointerX ®")
@@ -703,7 +704,7 @@ ErrorHandler:
         frm.Show()
     End Sub
 
-    Private Sub AddObjectToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AddObjectToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddObjectToolStripMenuItem1.Click
         AddObject()
     End Sub
 

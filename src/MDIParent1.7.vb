@@ -11,7 +11,7 @@ Imports Microsoft.VisualBasic
 Partial Public Class MDIParent1
     Inherits System.Windows.Forms.Form
 
-    Private Sub SaveMapAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveMapAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveMapAsToolStripMenuItem.Click
         Dim format As String
         Dim SFile As String
 
@@ -59,7 +59,7 @@ Partial Public Class MDIParent1
     Private Sub SaveFileDialog2_FileOk(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
     End Sub
 
-    Private Sub ToolStripButton1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
         AddMapLibraryNu()
     End Sub
 
@@ -92,15 +92,15 @@ Partial Public Class MDIParent1
     Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub AboutToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AboutToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem1.Click
         dlgAbout.ShowDialog()
     End Sub
 
-    Private Sub TextFileFormatToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextFileFormatToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextFileFormatToolStripMenuItem.Click
         CreateTextFile.ShowDialog()
     End Sub
 
-    Private Sub CsvFileFormatToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CsvFileFormatToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CsvFileFormatToolStripMenuItem.Click
         CreateReport = 0
         CreateCSV_File.ShowDialog()
     End Sub
@@ -207,7 +207,7 @@ Eror_Handler:
 
     End Sub
 
-    Private Sub SavePhotoAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SavePhotoAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SavePhotoAsToolStripMenuItem.Click
         Dim format As String
         Dim SFile As String
 
@@ -252,7 +252,7 @@ Eror_Handler:
 
     End Sub
 
-    Private Sub RunToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RunToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RunToolStripMenuItem.Click
         If GPSConnected = False Then Exit Sub
         ' Run needs a connected GPS and does nothing while a run is already active.
         If startD Then Exit Sub
@@ -274,7 +274,7 @@ Eror_Handler:
         End If
     End Sub
 
-    Private Sub StopToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StopToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StopToolStripMenuItem.Click
         If startD = False Then Exit Sub
         startD = False
         RUN.Image = Run1.Image
@@ -292,7 +292,7 @@ Eror_Handler:
     Private Sub Obj_On1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub Obj_On_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Obj_On_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Obj_On1.Click
         If ProjectFolder = "" Then
             MsgBox("Create/Open Project", MsgBoxStyle.Critical, "GeoPointerX ®")
             Exit Sub
@@ -313,7 +313,7 @@ Eror_Handler:
         End If
     End Sub
 
-    Private Sub Add_Object_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Add_Object_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Add_Object.Click
         If ProjectFolder = "" Then
             MsgBox("Create/Open Project", MsgBoxStyle.Critical, "GeoPointerX ®")
             Exit Sub
@@ -383,7 +383,7 @@ Eror_Handler:
 
     End Sub
 
-    Private Sub tmFix_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tmFix_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmFix.Tick
         On Error GoTo ERR_Handler
         ' The timer turns itself off on the first tick after the run stops.
         If startD = False Then
@@ -399,7 +399,7 @@ ERR_Handler:
 
     End Sub
 
-    Private Sub tmDist_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tmDist_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmDist.Tick
         On Error GoTo ERR_Handler
         If startD = False Then
             tmDist.Enabled = False : Exit Sub
@@ -428,7 +428,7 @@ ERR_Handler:
 
 
 
-    Private Sub tmPanel_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tmPanel_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmPanel.Tick
         frmControls.InvalidateControls()
 
         ' The panel is repainted once more on the tick that finds ShowPanel False, then the timer
@@ -444,7 +444,7 @@ ERR_Handler:
     ''' "databasePath#spPath" line per database; an existing entry is removed, with its .sp, .txt
     ''' and .csv files, before a new file is added.
     ''' </summary>
-    Private Sub AddDztFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AddDztFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddDztFileToolStripMenuItem.Click
         Dim F2 As New System.Windows.Forms.Form
         Dim removeSP As Boolean = False
         Dim origName As String
@@ -596,7 +596,7 @@ ERR_Handler:
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim F2 As New System.Windows.Forms.Form
 
         ' F2 only refers to dlgDZT, which is shown as an MDI child of this window.
@@ -613,7 +613,7 @@ ERR_Handler:
     Private Sub ToolStrip_ItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles ToolStrip.ItemClicked
     End Sub
 
-    Private Sub btnReg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnReg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReg.Click
         Registration.Nom.Text = ""
         Registration.text2.Text = ""
         Registration.Text1.Text = ""

@@ -17,7 +17,7 @@ Public Class ReportTabel
     Dim Index1 As Long, Index2 As Long
     Dim FileName_t As String
 
-    Private Sub OK_Button_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OK_Button_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub

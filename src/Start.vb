@@ -213,7 +213,7 @@ Public Class Start
 
     End Sub
  
-    Private Sub ddBaudRate_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ddBaudRate_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ddBaudRate.SelectedIndexChanged
         Bound = ddBaudRate.SelectedIndex
     End Sub
     Private Sub cmbDistInt_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -2,6 +2,8 @@ Imports System.Collections.Concurrent
 Imports System.IO
 Imports System.Threading
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs every test body on one UI thread (the program's default form instances belong to the
 ''' thread that made them), answers the modal dialogs the program opens on the way, and gives each
@@ -78,10 +80,12 @@ Public Module Ui
         Return condition()
     End Function
 
+    Private ReadOnly answered As New HashSet(Of Form)
+
     Private Sub Watch(ByVal sender As Object, ByVal e As EventArgs)
+        answered.RemoveWhere(Function(f) f.IsDisposed OrElse Not f.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Modal OrElse Not f.Visible OrElse f.Tag Is "answered" Then Continue For
-            f.Tag = "answered"
+            If Not f.Modal OrElse Not f.Visible OrElse Not answered.Add(f) Then Continue For
             Dim message = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             Dim text As String = f.Text & ": " & If(message Is Nothing, f.Name, CStr(message.GetValue(f)))
             Dialogs.Add(text)
