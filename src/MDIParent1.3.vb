@@ -607,7 +607,8 @@ ErrHand:
         ' check covers closing before StartAplicationX has created it.
         If IsNothing(objParser) = False Then objParser.Dispose()
         SaveToINI()
-        Application.Exit()
+        ' ExitThread closes the other windows once; under Mono, Exit raises this Closing again.
+        Application.ExitThread()
     End Sub
     ''' <summary>
     ''' This writes only the general keys, all in section "Gen" of INIDirectory. Colour and marker

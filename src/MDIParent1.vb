@@ -286,60 +286,6 @@ Partial Public Class MDIParent1
     As Boolean
     End Function
     ''' <summary>
-    ''' This returns the handle of the new capture window, or 0 when the window could not be made.
-    ''' dwStyle is normally WS_CHILD Or WS_VISIBLE so the preview sits inside the parent given by
-    ''' hWnd.
-    ''' </summary>
-    <DllImport("avicap32.dll", EntryPoint:="capCreateCaptureWindowA", CharSet:=CharSet.Ansi, SetLastError:=True)> _
-    Public Shared Function capCreateCaptureWindowA( _
-    <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpszWindowName As String, _
-    ByVal dwStyle As Integer, _
-    ByVal x As Integer, _
-    ByVal y As Integer, _
-    ByVal nWidth As Integer, _
-    ByVal nHeight As Short, _
-        ByVal hWnd As Integer, _
-    ByVal nID As Integer) _
-    As Integer
-    End Function
-
-    ''' <summary>
-    ''' lParam is marshalled AsAny so one declaration can pass either a number or a string, such as
-    ''' a file name for WM_CAP_FILE_SAVEAS. Strings go out as ANSI because this is the A entry
-    ''' point.
-    ''' </summary>
-    <DllImport("user32", EntryPoint:="SendMessageA", CharSet:=CharSet.Ansi, SetLastError:=True)> _
-    Public Shared Function SendMessage( _
-    ByVal hwnd As Integer, _
-    ByVal Msg As Integer, _
-        ByVal wParam As Integer, _
-    <MarshalAs(UnmanagedType.AsAny)> ByVal lParam As Object) _
-    As Integer
-    End Function
-
-    ''' <summary>
-    ''' Returns 0 on failure. With SWP_NOMOVE and SWP_NOSIZE set, the x, y, cx and cy arguments are
-    ''' ignored.
-    ''' </summary>
-    <DllImport("user32", EntryPoint:="SetWindowPos", CharSet:=CharSet.Ansi, SetLastError:=True)> _
-    Public Shared Function SetWindowPos( _
-    ByVal hwnd As Integer, _
-    ByVal hWndInsertAfter As Integer, _
-    ByVal x As Integer, _
-    ByVal y As Integer, _
-    ByVal cx As Integer, _
-    ByVal cy As Integer, _
-    ByVal wFlags As Integer) _
-    As Integer
-    End Function
-    '  ''''===========================================================  
-    ' очищение памяти занимаемой окном камеры
-    '  ''''===========================================================   
-    <DllImport("user32", EntryPoint:="DestroyWindow", CharSet:=CharSet.Ansi, SetLastError:=True)> _
-    Public Shared Function DestroyWindow(ByVal hndw As Integer) As Boolean
-    End Function
-
-    ''' <summary>
     ''' InitializeComponent must run before any control field is used; until it returns, every
     ''' WithEvents control above is Nothing.
     ''' </summary>
