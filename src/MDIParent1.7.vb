@@ -258,6 +258,10 @@ Eror_Handler:
         If startD Then Exit Sub
         DoPictur = True
         startD = True
+        ' The sampling timers start as in RUN_Click.
+        StopFix = False
+        If TimeMetr = 1 Then tmFix.Interval = BySec * 1000 : tmFix.Enabled = True
+        If TimeMetr = 0 Then tmDist.Enabled = True
         RUN.Image = Stop_run.Image
         ResizeORLoadMap = False
         RUN.Text = "Stop"

@@ -31,4 +31,29 @@ Public Module MainWindow
             f.Dispose()
         Next
     End Sub
+
+    ''' <summary>
+    ''' The rows of a query on one of the program's database files (a path as the program builds it).
+    ''' </summary>
+    Public Function Rows(ByVal file As String, ByVal sql As String) As List(Of Object())
+        Dim result As New List(Of Object())
+        Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & file.Replace("\", "/") & ";FailIfMissing=True")
+            con.Open()
+            Using cmd As New Mono.Data.Sqlite.SqliteCommand(sql, con), reader = cmd.ExecuteReader()
+                While reader.Read()
+                    Dim row(reader.FieldCount - 1) As Object
+                    reader.GetValues(row)
+                    result.Add(row)
+                End While
+            End Using
+        End Using
+        Return result
+    End Function
+
+    ''' <summary>
+    ''' Project ▸ Create New.
+    ''' </summary>
+    Public Sub NewProject()
+        Main().NewToolStripMenuItem1.PerformClick()
+    End Sub
 End Module

@@ -1,0 +1,98 @@
+Imports System.IO
+
+''' <summary>
+''' GPS receiver: connecting, the read-out, recording a track and the instrument rack, with the
+''' simulated receiver on COM1 (10 m north each epoch, 36 km/h).
+''' </summary>
+Public Class GpsTests
+
+    ''' <summary>
+    ''' Clicks Connect GPS and waits for the connection and a position.
+    ''' </summary>
+    Private Shared Sub Connect()
+        Main().GPS_off.PerformClick()
+        Assert.True(WaitFor(Function() ProjectGen.GPSConnected AndAlso ProjectGen.NorthingX <> 0, 5000), "not connected: " & Main().GPS_st.Text)
+    End Sub
+
+    Private Shared Function Points() As List(Of Object())
+        Return Rows(ProjectGen.File_Path, "SELECT ID, XL, YL, Dist, Vel FROM GPRInf ORDER BY ID")
+    End Function
+
+    <Fact>
+    Public Sub ConnectShowsConnectionSatellitesAndGridPosition()
+        OpenMain()
+        Using New Receiver(200)
+            Ui.Run(Sub()
+                       Connect()
+                       Assert.Equal("GPS connected to COM 1", Main().GPS_st.Text)
+                       Assert.True(WaitFor(Function() Main().SatAm.Text = "Satellites: 8", 2000))
+                       Assert.True(Main().GPS_on.Visible)
+                       ' 59.3293 N 18.0686 E in UTM zone 34 on WGS 84
+                       Assert.InRange(ProjectGen.EastingY, 333200, 333300)
+                       Assert.InRange(ProjectGen.NorthingX, 6580350, 6580900)
+                       Main().GPS_on.PerformClick()
+                       Assert.True(Main().GPS_off.Visible)
+                       Assert.Equal("GPS Desconnected", Main().GPS_st.Text)
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConnectWithoutReceiverTimesOut()
+        OpenMain()
+        Using New Receiver(0)
+            Ui.Run(Sub()
+                       Main().GPS_off.PerformClick()
+                       Assert.True(WaitFor(Function() Dialogs.Count > 0, 12000))
+                       Assert.True(Main().GPS_off.Visible)
+                   End Sub)
+        End Using
+        Assert.Contains("GeoPointerX ®: No GPS receiver available", Ui.Dialogs)
+    End Sub
+
+    <Fact>
+    Public Sub RunStoresPointsByTime()
+        OpenMain()
+        Using New Receiver(250)
+            Ui.Run(Sub()
+                       NewProject()
+                       Connect()
+                       Main().RUN.PerformClick()
+                       Pump(3300)
+                       Main().RUN.PerformClick()
+                       Dim p = Points()
+                       Assert.InRange(p.Count, 3, 4)
+                       Assert.Equal(Enumerable.Range(0, p.Count).Select(Function(i) CLng(i)), p.Select(Function(r) CLng(r(0))))
+                       ' about 40 m north every second, on the same easting
+                       For i As Integer = 1 To p.Count - 1
+                           Assert.InRange(CLng(p(i)(1)) - CLng(p(i - 1)(1)), 25, 55)
+                       Next
+                       Assert.EndsWith(" m", CStr(p.Last()(3)))
+                       Assert.Equal("36 km/h", CStr(p.Last()(4)))
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RunStoresPointsByDistance()
+        OpenMain(Sub(data)
+                     SetIni(data, "GPS.INI", "TimeMetr", "0")
+                     SetIni(data, "GPS.INI", "ByMeters", "60")
+                 End Sub)
+        Using New Receiver(100)
+            Ui.Run(Sub()
+                       NewProject()
+                       Connect()
+                       Main().RUN.PerformClick()
+                       Pump(3500)
+                       Main().RUN.PerformClick()
+                       Dim p = Points()
+                       Assert.InRange(p.Count, 2, 4)
+                       For i As Integer = 1 To p.Count - 1
+                           Assert.True(CLng(p(i)(1)) - CLng(p(i - 1)(1)) >= 60)
+                       Next
+                   End Sub)
+        End Using
+    End Sub
+
+End Class
