@@ -134,6 +134,7 @@ ErrHand:
         My.Computer.FileSystem.CopyFile(S_pINI, Des_pINI, True)
 
         'COPY FILE IN INI FOLDEr
+        FileINIDir = Des_pINI
         ReadPrINI()
         Exit Sub
 ErrHand:

@@ -444,7 +444,7 @@ FelKarta:
             End If
 
             .PortName = "COM" + ComInt.ToString
-            .BaudRate = Bound
+            If Bound > 0 Then .BaudRate = Choose(Bound, 4800, 9600, 19200, 14400, 38400, 57600)
             .Parity = 0
             .DataBits = 8
         End With
@@ -473,7 +473,7 @@ FelPort:
         If Bound = 0 Then
             objParser.BaudRate = 0
         Else
-            objParser.BaudRate = Bound
+            objParser.BaudRate = serialPort.BaudRate
         End If
 
         objParser.PortEnabled = True
@@ -677,16 +677,16 @@ Errhand:
             ' Splits decimal degrees into degrees, minutes and seconds. 59.3293 gives 59, then
             ' 19 (0.3293 × 60 = 19.758), then 45.5 (0.758 × 60).
             If LLShow = 2 Then
-                deg2 = CType(Math.Floor(LatVal), Integer)
-                min2 = LatVal - deg2
+                deg2 = CType(Math.Truncate(LatVal), Integer)
+                min2 = Math.Abs(LatVal - deg2)
                 Sec_Up = CType(Math.Truncate(min2 * 60), Single)
                 sec2 = (((min2 * 60) - Sec_Up) * 60)
                 SecF = Format(sec2, "##.0")
                 GPSLatitude = deg2 & "° " & Sec_Up & "' " & SecF & "″"
 
 
-                deg2 = CType(Math.Floor(LonVal), Integer)
-                min2 = LonVal - deg2
+                deg2 = CType(Math.Truncate(LonVal), Integer)
+                min2 = Math.Abs(LonVal - deg2)
                 Sec_Up = CType(Math.Truncate(min2 * 60), Single)
                 sec2 = (((min2 * 60) - Sec_Up) * 60)
                 SecF = Format(sec2, "##.0")
@@ -747,15 +747,15 @@ Errhand:
                     distance_in_meters = (dX + dY) ^ 0.5
 
                     ' With GE = 1, steps of 2 or less are dropped as jitter. With either
-                    ' setting, nothing is added while VelMetrSec is zero or below.
+                    ' setting, nothing is added while the speed (velosity, m/s) is zero.
                     If GE = 1 Then
-                        If distance_in_meters > 2 And VelMetrSec > 0 Then
+                        If distance_in_meters > 2 And velosity > 0 Then
                             Total_distance_in_meters = Total_distance_in_meters + distance_in_meters
                         End If
                     End If
 
                     If GE = 0 Then
-                        If VelMetrSec > 0 Then Total_distance_in_meters = Total_distance_in_meters + distance_in_meters
+                        If velosity > 0 Then Total_distance_in_meters = Total_distance_in_meters + distance_in_meters
                     End If
                     If LengthSyst = 1 Then
                         Distans = Total_distance_in_meters

@@ -95,4 +95,60 @@ Public Class GpsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub InstrumentRackFollowsTheReceiverAndItsMarkerStoresAPoint()
+        OpenMain()
+        Using New Receiver(200)
+            Ui.Run(Sub()
+                       NewProject()
+                       Main().Panel_on.PerformClick()
+                       Dim rack = SerialPortVB.My.MyProject.Forms.frmControls
+                       Assert.True(rack.Visible)
+                       Connect()
+                       Assert.True(WaitFor(Function() rack.AGauge1.Value = 36 AndAlso AllControls(rack).OfType(Of TextBox).Any(Function(t) t.Text = "22"), 3000))
+                       Assert.Equal("36", rack.lblSpeed.Text)
+                       Assert.Equal(38, ProjectGen.SatSNR(2))
+                       Main().RUN.PerformClick()
+                       Pump(1200)
+                       Assert.True(ProjectGen.Distans > 0)
+                       rack.Button2.PerformClick()
+                       Assert.Equal(0, ProjectGen.Distans)
+                       Dim before As Integer = Points().Count
+                       rack.Button1.PerformClick()
+                       Assert.Equal(before + 1, Points().Count)
+                       Main().RUN.PerformClick()
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProjectMenuRunInMilesPerHourStoresPointsWithDistance()
+        OpenMain(Sub(data) SetIni(data, "File.INI", "VelSyst", "2"))
+        Using New Receiver(250)
+            Ui.Run(Sub()
+                       NewProject()
+                       Connect()
+                       Main().RunToolStripMenuItem.PerformClick()
+                       Pump(2300)
+                       Main().StopToolStripMenuItem.PerformClick()
+                       Dim p = Points()
+                       Assert.True(p.Count >= 2)
+                       Assert.Equal("22 miles/h", CStr(p.Last()(4)))
+                       Assert.True(Val(p.Last()(3)) > 0, "distance " & CStr(p.Last()(3)))
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SouthWestPositionShowsInDegreesMinutesSecondsWithAutoDetectedBaudRate()
+        OpenMain(Sub(data) SetIni(data, "GPS.INI", "Bound", "0"))
+        Using New Receiver(200, 1, Function(body) body.Replace(",N,", ",S,").Replace(",E,", ",W,"))
+            Ui.Run(Sub()
+                       Connect()
+                       Assert.StartsWith("-59° 19' 4", ProjectGen.GPSLatitude)
+                       Assert.Equal("-18° 4' 7″", ProjectGen.GPSLong)
+                   End Sub)
+        End Using
+    End Sub
+
 End Class

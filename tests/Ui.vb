@@ -117,6 +117,8 @@ Public Module Ui
         Dim source As String = Directory.GetDirectories(installed).Single(Function(d) File.Exists(Path.Combine(d, "GPS.INI")))
         Dim copy As String = Path.Combine(root, Path.GetFileName(source))
         CopyTree(source, copy)
+        ' The shipped files as they are in the source tree, whatever an earlier run saved over them.
+        CopyTree(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "src", "AppData"), copy)
         Directory.CreateDirectory(Path.Combine(root, "Data"))
         SetIni(copy, "GPS.INI", "DefDir", Path.Combine(root, "Data"))
         key.SetValue("APPDATA", root)
