@@ -619,7 +619,7 @@ Errhand:
         ' after the picture is saved to PathPicture.
         PreviewVideo(PictureShow.PhotoPictureBox)
         CaptureImage()
-        bmap.Save(PathPicture)
+        bmap.Save(PathPicture.Replace("\", "/"))
         StopPreviewWindow()
         DoPictur = True
         ' Unlike Show_Picture, this also stores the capture through SaveToDB.

@@ -316,7 +316,8 @@ ErrorHandler:
         DB_Index = 0
         RecIndex = 0
         AktivDB_isFirst = False
-        File_Path = ProjectFolder & "\Database\" & AktivDB_Name
+        ' The new database (File_Path, set by CreateProject) becomes the active one.
+        AktivDB_Name = FileSName & ".mdb"
         frmTree.treeFiles.Nodes.Clear()
         frmTree.StartNode()
         frmTree.treeFiles.Update()

@@ -306,8 +306,8 @@ Public Class frmMain
             ' number gives 0.
             GPSSpeed = CLng(Val(VelPr(i)))
             Dim VEL As String = VelPr(i)
-            GPSE = Xpr(i)
-            GPSN = Ypr(i)
+            GPSE = Ypr(i)
+            GPSN = Xpr(i)
 
             GPSHas = Haslpr(i)
             GPSHae = HaePr(i)

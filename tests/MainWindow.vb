@@ -56,4 +56,21 @@ Public Module MainWindow
     Public Sub NewProject()
         Main().NewToolStripMenuItem1.PerformClick()
     End Sub
+
+    ''' <summary>
+    ''' A new project with a track recorded by time from the simulated receiver (about one point a
+    ''' second); the receiver is left connected.
+    ''' </summary>
+    Public Function RecordTrack(ByVal milliseconds As Integer) As Receiver
+        Dim gps As New Receiver(250)
+        Ui.Run(Sub()
+                   NewProject()
+                   Main().GPS_off.PerformClick()
+                   Assert.True(WaitFor(Function() ProjectGen.GPSConnected AndAlso ProjectGen.NorthingX <> 0, 5000))
+                   Main().RUN.PerformClick()
+                   Pump(milliseconds)
+                   Main().RUN.PerformClick()
+               End Sub)
+        Return gps
+    End Function
 End Module

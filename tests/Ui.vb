@@ -21,6 +21,11 @@ Public Module Ui
     ''' Picks the button to press in a dialog by its text; "" closes the dialog instead.
     ''' </summary>
     Public Answer As Func(Of String, String) = Function(d) ""
+    ''' <summary>
+    ''' Works a dialog itself (fills it in, presses its buttons) and returns True, or returns False
+    ''' to leave it to Answer. Both go back to their defaults after each Run.
+    ''' </summary>
+    Public Respond As Func(Of Form, Boolean) = Function(f) False
 
     Public Sub Run(ByVal body As Action)
         If uiThread Is Nothing Then
@@ -46,6 +51,8 @@ Public Module Ui
                          Catch ex As Exception
                              failure = ex
                          Finally
+                             Answer = Function(d) ""
+                             Respond = Function(f) False
                              watcher.Stop()
                              watcher.Dispose()
                              done.Set()
@@ -83,20 +90,37 @@ Public Module Ui
     Private ReadOnly answered As New HashSet(Of Form)
 
     Private Sub Watch(ByVal sender As Object, ByVal e As EventArgs)
-        answered.RemoveWhere(Function(f) f.IsDisposed OrElse Not f.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Modal OrElse Not f.Visible OrElse Not answered.Add(f) Then Continue For
+            AddHandler f.VisibleChanged, AddressOf Hidden
             Dim message = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             Dim text As String = f.Text & ": " & If(message Is Nothing, f.Name, CStr(message.GetValue(f)))
             Dialogs.Add(text)
-            Dim pick As String = Answer(text)
-            Dim button = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = pick)
-            If button IsNot Nothing Then
-                button.PerformClick()
-            Else
-                f.Close()
-            End If
+            ' A timer does not tick again while its own Tick runs, so dialogs that this answer opens
+            ' in turn are watched by a second one.
+            Using nested As New Windows.Forms.Timer With {.Interval = 50}
+                AddHandler nested.Tick, AddressOf Watch
+                nested.Start()
+                If Respond(f) Then Continue For
+                Dim pick As String = Answer(text)
+                Dim button = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = pick)
+                If button IsNot Nothing Then
+                    button.PerformClick()
+                Else
+                    f.Close()
+                End If
+            End Using
         Next
+    End Sub
+
+    ''' <summary>
+    ''' A dialog that was answered and is hidden again is watched anew when it is shown again.
+    ''' </summary>
+    Private Sub Hidden(ByVal sender As Object, ByVal e As EventArgs)
+        Dim f As Form = CType(sender, Form)
+        If f.Visible Then Exit Sub
+        answered.Remove(f)
+        RemoveHandler f.VisibleChanged, AddressOf Hidden
     End Sub
 
     Public Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
@@ -145,4 +169,12 @@ Public Module Ui
     Public Function GetIni(ByVal path As String, ByVal key As String) As String
         Return IO.File.ReadAllLines(path).Where(Function(l) l.StartsWith(key & "=")).Select(Function(l) l.Substring(key.Length + 1)).FirstOrDefault()
     End Function
+
+    ''' <summary>
+    ''' Raises a mouse event (MouseDown, MouseUp, ...) on a control as a click at (x, y) would.
+    ''' </summary>
+    Public Sub Mouse(ByVal target As Control, ByVal name As String, ByVal x As Integer, ByVal y As Integer, Optional ByVal button As MouseButtons = MouseButtons.Left)
+        Dim m = GetType(Control).GetMethod("On" & name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        m.Invoke(target, {New MouseEventArgs(button, 1, x, y, 0)})
+    End Sub
 End Module
