@@ -6,7 +6,7 @@ dotnet build tests/SerialPortVB.Tests.vbproj -v q -nologo || exit 1
 export MONO_IOMAP=all
 xvfb-run -a -s "-screen 0 1280x1024x24" \
   mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
-  tests/bin/Debug/net48/SerialPortVB.Tests.dll -noshadow "$@" | tee /tmp/serialportvb-tests.log
+  tests/bin/Debug/net48/SerialPortVB.Tests.dll -noshadow "$@" | tee tests/bin/test-run.log
 rc=${PIPESTATUS[0]}
-awk '/Total: /{gsub(",","");for(i=1;i<=NF;i++){if($i=="Total:")t=$(i+1);if($i=="Failed:")f=$(i+1);if($i=="Errors:")e=$(i+1)}} END{if(t!="")print t-f-e " passed, " f+e " failed"}' /tmp/serialportvb-tests.log
+awk '/Total: /{gsub(",","");for(i=1;i<=NF;i++){if($i=="Total:")t=$(i+1);if($i=="Failed:")f=$(i+1);if($i=="Errors:")e=$(i+1)}} END{if(t!="")print t-f-e " passed, " f+e " failed"}' tests/bin/test-run.log
 exit $rc

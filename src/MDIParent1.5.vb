@@ -164,6 +164,8 @@ Partial Public Class MDIParent1
         'Sparparametrar!
         SaveFileDialog1.InitialDirectory = DefDir
         SaveFileDialog1.Filter = "GeoPointerX Files (*.gpx)|*.gpx"
+        ' The name chosen is the new project folder, so no ".gpx" is added to it.
+        SaveFileDialog1.AddExtension = False
         SaveFileDialog1.ShowDialog()
 
         If SaveFileDialog1.FileName <> "" Then
@@ -187,6 +189,8 @@ Partial Public Class MDIParent1
             File_Path = ProjectFolder + "\Database\" + AktivDB_Name
             ' Replace removes every ".gpx" in the name, not only the ending.
             Dim TTT As String = ProjectFile2.Replace(".gpx", "")
+            ProjectName = TTT
+            ProjectFile_gpx = ProjectFolder + "\" + ProjectFile2
 
             frmTree.Text = TTT
         End If

@@ -14,7 +14,13 @@ Public Module MainWindow
     ''' folder it reads.
     ''' </summary>
     Public Function OpenMain(Optional ByVal prepare As Action(Of String) = Nothing) As String
-        Dim data As String = FreshAppData()
+        Return OpenMainOn(FreshAppData(), prepare)
+    End Function
+
+    ''' <summary>
+    ''' The same on the data folder an earlier window used (the program started again).
+    ''' </summary>
+    Public Function OpenMainOn(ByVal data As String, Optional ByVal prepare As Action(Of String) = Nothing) As String
         If prepare IsNot Nothing Then prepare(data)
         Ui.Run(Sub()
                    CloseAll()

@@ -177,4 +177,18 @@ Public Module Ui
         Dim m = GetType(Control).GetMethod("On" & name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         m.Invoke(target, {New MouseEventArgs(button, 1, x, y, 0)})
     End Sub
+
+    ''' <summary>
+    ''' The next file dialog (open or save) is answered with this file.
+    ''' </summary>
+    Public Sub PickFile(ByVal file As String)
+        Respond = Function(f)
+                      Dim box = AllControls(f).OfType(Of ComboBox).FirstOrDefault(Function(c) f.GetType().Name = "DialogForm" AndAlso Not c.Text.Contains("(*."))
+                      If box Is Nothing Then Return False
+                      box.Text = file
+                      AllControls(f).OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                      Respond = Function(g) False
+                      Return True
+                  End Function
+    End Sub
 End Module

@@ -1,0 +1,103 @@
+Imports System.IO
+
+''' <summary>
+''' Projects and settings: the general settings, exit, create, open, close, save as, remove,
+''' project settings and the project tree.
+''' </summary>
+Public Class ProjectTests
+
+    <Fact>
+    Public Sub GeneralSettingsAreInGpsIniAfterExitAndBackAfterTheNextStart()
+        Dim data As String = OpenMain()
+        Ui.Run(Sub()
+                   Respond = Function(f)
+                                 Dim settings = TryCast(f, SerialPortVB.Start)
+                                 If settings Is Nothing Then Return False
+                                 settings.cmbGrid.SelectedIndex = 6
+                                 settings.cmbData.SelectedIndex = 5
+                                 settings.ddPort.SelectedIndex = 2
+                                 settings.ddBaudRate.SelectedIndex = 2
+                                 settings.btnGE.Checked = True
+                                 settings.Button1.PerformClick()
+                                 Return True
+                             End Function
+                   Main().ToolStripButton8.PerformClick()
+                   Main().ExitToolStripMenuItem1.PerformClick()
+                   Assert.Empty(Application.OpenForms)
+               End Sub)
+        Dim ini As String = Path.Combine(data, "GPS.INI")
+        Assert.Equal({"6", "Swedish Grid", "5", "2", "2", "1"}, {"GridValue", "GridLockal", "DatumValue", "PortName", "Bound", "GE"}.Select(Function(k) GetIni(ini, k)))
+        OpenMainOn(data)
+        Ui.Run(Sub()
+                   Assert.Equal(6, CInt(ProjectGen.GridValue))
+                   Assert.Equal(5, CInt(ProjectGen.DatumValue))
+                   Assert.Equal(2, CInt(ProjectGen.Bound))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TestingTheReceiverFromTheSettingsReportsWhatThePortGives()
+        OpenMain()
+        Using New Receiver(200)
+            Ui.Run(Sub()
+                       Respond = Function(f)
+                                     Dim settings = TryCast(f, SerialPortVB.Start)
+                                     If settings Is Nothing Then Return False
+                                     settings.Button2.PerformClick()
+                                     WaitFor(Function() Dialogs.Any(Function(d) d.Contains("No GPS receiver") OrElse d.Contains("Connection OK")), 6000)
+                                     settings.Button1.PerformClick()
+                                     Return True
+                                 End Function
+                       Main().SettingsToolStripMenuItem.PerformClick()
+                   End Sub)
+        End Using
+        Assert.Contains("GeoPointerX ®: No GPS receiver available", Ui.Dialogs)
+    End Sub
+
+    <Fact>
+    Public Sub ProjectIsCreatedClosedOpenedSavedUnderANewNameAndRemoved()
+        OpenMain()
+        Ui.Run(Sub()
+                   NewProject()
+                   Dim folder As String = ProjectGen.ProjectFolder.Replace("\", "/")
+                   For Each f In {"Database/DB1.mdb", "Database/DB1.INI", "Maps/M.mdb", "Project1.gpx", "Reports", "DataFiles"}
+                       Assert.True(File.Exists(Path.Combine(folder, f)) OrElse Directory.Exists(Path.Combine(folder, f)), f)
+                   Next
+                   Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
+                   Assert.Equal("Project1", tree.Text)
+                   Assert.NotEmpty(tree.treeFiles.Nodes.Find("DB1.mdb", True))
+                   Assert.Equal(ProjectGen.ProjectFolder & "\Database\DB1.INI", ProjectGen.FileINIDir)
+
+                   ' a project setting kept in the project INI over close and open
+                   ProjectGen.BySec = 4
+                   Main().NewProjectToolStripMenuItem.PerformClick()
+                   Assert.Equal("", ProjectGen.ProjectFolder)
+                   Assert.False(ProjectGen.TreeLoad)
+                   ProjectGen.BySec = 1
+                   PickFile(Path.Combine(folder, "Project1.gpx"))
+                   Main().OpenToolStripButton.PerformClick()
+                   Assert.Equal("Project1", ProjectGen.ProjectName)
+                   Assert.EndsWith("DB1.mdb", ProjectGen.File_Path)
+                   Assert.Equal(4, CInt(ProjectGen.BySec))
+                   Assert.True(SerialPortVB.My.MyProject.Forms.frmMain.Visible)
+                   Assert.NotEmpty(SerialPortVB.My.MyProject.Forms.frmTree.treeFiles.Nodes.Find("DB1.mdb", True))
+
+                   Dim survey As String = Path.Combine(Path.GetDirectoryName(folder), "Survey")
+                   PickFile(survey)
+                   Main().SaveProjectAsToolStripMenuItem.PerformClick()
+                   Assert.True(File.Exists(Path.Combine(survey, "Survey.gpx")))
+                   Assert.False(Directory.Exists(folder))
+                   Assert.Equal("Survey", ProjectGen.ProjectName)
+                   Main().NewProjectToolStripMenuItem.PerformClick()
+                   PickFile(Path.Combine(survey, "Survey.gpx"))
+                   Main().OpenToolStripButton.PerformClick()
+                   Assert.Equal("Survey", ProjectGen.ProjectName)
+                   Assert.True(File.Exists(ProjectGen.File_Path.Replace("\", "/")))
+
+                   Main().ToolStripButton9.PerformClick()
+                   Assert.False(Directory.Exists(survey))
+                   Assert.Equal("", ProjectGen.ProjectFolder)
+               End Sub)
+    End Sub
+
+End Class
