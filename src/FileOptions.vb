@@ -170,10 +170,6 @@ Public Class FileOptions
         If RaportLoaded = True Then
             frmReport.PictureBox1.Invalidate()
         End If
-        MDIParent1.SaveToINIProject()
-        MDIParent1.SaveToINI()
-        MDIParent1.Save_Def()
-
         ' CameraLoad keeps the camera window from being shown a second time.
         If chCamera.Checked = True Then
             UsCamera = 1
@@ -195,6 +191,10 @@ Public Class FileOptions
             PictureShow.Close()
             MDIParent1.CameraToolStripMenuItem.Checked = False
         End If
+        ' Saved once the camera choice is in UsCamera too.
+        MDIParent1.SaveToINIProject()
+        MDIParent1.SaveToINI()
+        MDIParent1.Save_Def()
 
 
         DialogResult = DialogResult.OK

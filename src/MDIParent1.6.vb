@@ -311,6 +311,7 @@ ErrorHandler:
             Exit Sub
         End If
         CreateProject()
+        CreateFileINI()
         ' DB_Index restarts at 0, so the first point in the new database gets ID 0. Distance
         ' totals are reset with it.
         DB_Index = 0

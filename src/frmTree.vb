@@ -1292,9 +1292,9 @@ L0:
 
     Private Sub treeFiles_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles treeFiles.KeyDown
         If e.KeyCode = Keys.Delete Then
-            ' Image indices 7 and 8 are the database icons set in Fill. SelectedImageIndex is
-            ' copied from the node in AfterSelect, so this test identifies database nodes.
-            If treeFiles.SelectedImageIndex = 7 Or treeFiles.SelectedImageIndex = 8 Then
+            ' Image indices 7 and 8 are the database icons set in Fill, so this test identifies
+            ' database nodes (Mono's TreeView keeps no SelectedImageIndex, hence the node's own).
+            If treeFiles.SelectedNode.ImageIndex = 7 Or treeFiles.SelectedNode.ImageIndex = 8 Then
                 If MsgBox("Delete?", vbOKCancel, "GeoPointerX ®") = vbOK Then DeleteDB()
             End If
         End If
@@ -1304,7 +1304,7 @@ L0:
     ''' The menu item behind this handler is captioned "Delete DB".
     ''' </summary>
     Private Sub EditPoint1ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditPoint1ToolStripMenuItem.Click
-        If treeFiles.SelectedImageIndex = 7 Or treeFiles.SelectedImageIndex = 8 Then
+        If treeFiles.SelectedNode.ImageIndex = 7 Or treeFiles.SelectedNode.ImageIndex = 8 Then
             If MsgBox("Delete?", vbOKCancel, "GeoPointerX ®") = vbOK Then DeleteDB()
         End If
     End Sub
@@ -1736,7 +1736,7 @@ L0:
         Carta.Resize_Recalculate()
         Carta.RecalcDbVal()
         Carta.PictureBox1.Invalidate()
-        ProjectFile_gpx = FileName ' Name with full path
+        ProjectFile_gpx = ProjectFolder & "\" & ProjectName & ".gpx" ' Name with full path
         MDIParent1.ReadGPX_file()
         DataSP = False
         SelectedDZT_file = ""

@@ -100,4 +100,62 @@ Public Class ProjectTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ProjectSettingsAreWrittenToTheProjectAndGeneralIniFiles()
+        Dim data As String = OpenMain()
+        Ui.Run(Sub()
+                   NewProject()
+                   Respond = Function(f)
+                                 Dim options = TryCast(f, SerialPortVB.FileOptions)
+                                 If options Is Nothing Then Return False
+                                 options.ComboBox1.Text = "Distance"
+                                 options.cmbDistInt.Text = "25"
+                                 options.cmbLengthSyst.SelectedIndex = 1
+                                 options.cmbVelSyst.SelectedIndex = 1
+                                 options.chCamera.Checked = True
+                                 options.OK_Button.PerformClick()
+                                 Return True
+                             End Function
+                   Main().ProjectSettingsToolStripMenuItem.PerformClick()
+                   Assert.True(SerialPortVB.My.MyProject.Forms.PictureShow.Visible)
+                   For Each ini In {ProjectGen.FileINIDir.Replace("\", "/"), Path.Combine(data, "File.INI")}
+                       Assert.Equal({"0", "25", "2", "2", "1"}, {"TimeMetr", "ByMeters", "LengthSyst", "VelSyst", "UsCamera"}.Select(Function(k) GetIni(ini, k)))
+                   Next
+                   Assert.Equal("25", GetIni(Path.Combine(data, "GPS.INI"), "ByMeters"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TreeSelectsRenamesAndDeletesDatabases()
+        OpenMain()
+        Ui.Run(Sub()
+                   NewProject()
+                   Main().AddNew.PerformClick()
+                   Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
+                   Dim database As String = Path.GetDirectoryName(ProjectGen.File_Path.Replace("\", "/"))
+                   Dim datum As Integer = ProjectGen.DatumValue
+                   tree.treeFiles.SelectedNode = tree.treeFiles.Nodes.Find("DB1.mdb", True).Single()
+                   tree.SelectDBToolStripMenuItem1.PerformClick()
+                   Assert.EndsWith("DB1.mdb", ProjectGen.File_Path)
+                   Assert.Equal(8, tree.treeFiles.Nodes.Find("DB1.mdb", True).Single().ImageIndex)
+                   Assert.Equal(datum, CInt(ProjectGen.DatumValue))
+
+                   tree.treeFiles.SelectedNode = tree.treeFiles.Nodes.Find("DB2.mdb", True).Single()
+                   PickFile(Path.Combine(database, "Line2.mdb"))
+                   tree.AddMapToLibToolStripMenuItem.PerformClick()
+                   Assert.True(File.Exists(Path.Combine(database, "Line2.mdb")) AndAlso File.Exists(Path.Combine(database, "Line2.INI")))
+                   Assert.NotEmpty(tree.treeFiles.Nodes.Find("Line2.mdb", True))
+
+                   tree.treeFiles.SelectedNode = tree.treeFiles.Nodes.Find("Line2.mdb", True).Single()
+                   Answer = Function(d) "OK"
+                   tree.EditPoint1ToolStripMenuItem.PerformClick()
+                   Assert.False(File.Exists(Path.Combine(database, "Line2.mdb")) OrElse File.Exists(Path.Combine(database, "Line2.INI")))
+                   Assert.Empty(tree.treeFiles.Nodes.Find("Line2.mdb", True))
+                   tree.treeFiles.SelectedNode = tree.treeFiles.Nodes.Find("DB1.mdb", True).Single()
+                   tree.EditPoint1ToolStripMenuItem.PerformClick()
+                   Assert.True(File.Exists(Path.Combine(database, "DB1.mdb")))
+               End Sub)
+        Assert.Contains("GeoPointerX ®: At least one database must be available in a project", Ui.Dialogs)
+    End Sub
+
 End Class

@@ -183,8 +183,9 @@ Public Module Ui
     ''' </summary>
     Public Sub PickFile(ByVal file As String)
         Respond = Function(f)
-                      Dim box = AllControls(f).OfType(Of ComboBox).FirstOrDefault(Function(c) f.GetType().Name = "DialogForm" AndAlso Not c.Text.Contains("(*."))
-                      If box Is Nothing Then Return False
+                      Dim label = AllControls(f).OfType(Of Label).FirstOrDefault(Function(l) l.Text = "File name:")
+                      If label Is Nothing Then Return False
+                      Dim box = AllControls(f).OfType(Of ComboBox).OrderBy(Function(c) Math.Abs(c.Top - label.Top)).First()
                       box.Text = file
                       AllControls(f).OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
                       Respond = Function(g) False
