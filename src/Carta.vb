@@ -441,12 +441,12 @@ Public Class Carta
                 ProjectGen.MapNameS = ProjectGen.ProjectFolder & "\Maps\" & ProjectGen.SelectedMapR
 
                 Me.Height = CInt(CSng(Me.Width / PwPh))
-                Me.BackgroundImage = Image.FromFile(ProjectGen.MapNameS)
+                Me.BackgroundImage = Image.FromFile(ProjectGen.MapNameS.Replace("\", "/"))
 
                 ' Image.FromFile keeps the map file open for as long as the image lives. Copying
                 ' into a new Bitmap and disposing the loaded one leaves PictureBox1 holding only
                 ' the copy.
-                Dim bmp As Image = Image.FromFile(ProjectGen.MapNameS)
+                Dim bmp As Image = Image.FromFile(ProjectGen.MapNameS.Replace("\", "/"))
                 PictureBox1.Image = New Bitmap(bmp)
                 bmp.Dispose()
 
@@ -951,7 +951,7 @@ TestError:
 
         ' The displayed bitmaps are copies, so once bmp is disposed these two images no longer
         ' hold the map file.
-        Dim bmp As Image = Image.FromFile(ProjectGen.MapNameS)
+        Dim bmp As Image = Image.FromFile(ProjectGen.MapNameS.Replace("\", "/"))
         PictureBox1.Image = New Bitmap(bmp)
         Me.BackgroundImage = New Bitmap(bmp)
         bmp.Dispose()
@@ -1039,7 +1039,7 @@ TestError:
 
 
         If ProjectGen.MapNameS <> "" Then
-            Me.BackgroundImage = Image.FromFile(ProjectGen.MapNameS)
+            Me.BackgroundImage = Image.FromFile(ProjectGen.MapNameS.Replace("\", "/"))
             ProjectGen.RePaintMap = True
 
 
@@ -1928,7 +1928,7 @@ ErrorOutput:
         ' The clean map must replace the image before updateImage runs, because it draws icons
         ' over whatever PictureBox1 shows.
         ProjectGen.MapNameS = ProjectGen.ProjectFolder & "\Maps\" & ProjectGen.SelectedMapR
-        GPR_img = Image.FromFile(ProjectGen.MapNameS)
+        GPR_img = Image.FromFile(ProjectGen.MapNameS.Replace("\", "/"))
         PictureBox1.Image = New Bitmap(GPR_img)
         GPR_img.Dispose()
         ReloadObjectEfterEdit()

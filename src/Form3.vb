@@ -52,7 +52,7 @@ Public Class Form3
         ' Copying into a new Bitmap and disposing the loaded image releases the file that
         ' Image.FromFile keeps open. Without this the library file would stay locked while it is
         ' previewed.
-        Dim a As Image = Image.FromFile(FileToOpen)
+        Dim a As Image = Image.FromFile(FileToOpen.Replace("\", "/"))
         PictureBox1.Image = New Bitmap(a)
         a.Dispose()
 

@@ -691,7 +691,7 @@ L0:
         picLM.Image = Image.FromFile(PicturePathMap)
         strFilePath = MapLibDir & "\" & MapName & ".png"
         lngFileFormat = Imaging.ImageFormat.Png
-        picLM.Image.Save(strFilePath, lngFileFormat)
+        picLM.Image.Save(strFilePath.Replace("\", "/"), lngFileFormat)
 
         ' Positions are 1-based, so LOF + 1 is the first byte past the end. For a 1000-byte PNG
         ' the labels land at 1001, 1022, 1043, 1065, 1087, 1104, 1121 and 1138, and the values at

@@ -1,0 +1,130 @@
+Imports System.IO
+
+''' <summary>
+''' Maps: the map library, adding a map to a project, the map window with its point menu, saving
+''' and printing the map. The test map covers the simulated track: UTM 34 N, 2000 m by 1500 m.
+''' </summary>
+Public Class MapTests
+    Private Const NorthMax As Integer = 6581500, NorthMin As Integer = 6580000
+    Private Const EastMin As Integer = 332500, EastMax As Integer = 334500
+
+    ''' <summary>
+    ''' A 400 x 300 image to georeference, in a new folder.
+    ''' </summary>
+    Private Shared Function Picture(ByVal name As String) As String
+        Dim file As String = Path.Combine(Path.GetTempPath(), "spvb-img-" & Guid.NewGuid().ToString("N"), name)
+        Directory.CreateDirectory(Path.GetDirectoryName(file))
+        Using bmp As New Bitmap(400, 300), g As Graphics = Graphics.FromImage(bmp)
+            g.Clear(Color.LightYellow)
+            g.DrawLine(Pens.Blue, 0, 150, 400, 150)
+            bmp.Save(file, Imaging.ImageFormat.Png)
+        End Using
+        Return file
+    End Function
+
+    ''' <summary>
+    ''' Tools ▸ Add Map Library, choose the image and georeference it by its corners.
+    ''' </summary>
+    Public Shared Sub AddToLibrary(ByVal name As String)
+        Main().AddMapLibraryToolStripMenuItem.PerformClick()
+        Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
+        tree.cmbXYMode.SelectedIndex = 1
+        PickFile(Picture(name & ".png"))
+        tree.btSelect.PerformClick()
+        tree.txtNorth1.Text = CStr(NorthMax)
+        tree.txtEast1.Text = CStr(EastMin)
+        tree.txtNorth2.Text = CStr(NorthMin)
+        tree.txtEast2.Text = CStr(EastMax)
+        tree.txtName.Text = name
+        tree.btnsave.PerformClick()
+    End Sub
+
+    Private Shared Function Tail(ByVal file As String) As String
+        Dim bytes() As Byte = IO.File.ReadAllBytes(file)
+        Return Text.Encoding.ASCII.GetString(bytes, bytes.Length - 180, 180)
+    End Function
+
+    <Fact>
+    Public Sub LibraryGeoreferencesAnImageByItsCornersAndByTwoPoints()
+        Dim data As String = OpenMain()
+        Ui.Run(Sub()
+                   AddToLibrary("City")
+                   Dim saved As String = Path.Combine(data, "MapLibFolder", "City.png")
+                   Using map As New Bitmap(saved)
+                       Assert.Equal(New Size(400, 300), map.Size)
+                   End Using
+                   Dim info As String = Tail(saved)
+                   Assert.Contains("tEXtNorMax6581500", info)
+                   Assert.Contains("tEXtEastMin332500", info)
+                   Assert.EndsWith("tEXtMapL", info)
+
+                   Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
+                   tree.cmbXYMode.SelectedIndex = 0
+                   PickFile(Picture("Park.png"))
+                   tree.btSelect.PerformClick()
+                   Dim box = SerialPortVB.My.MyProject.Forms.Form1.PictureBox1
+                   ' control points at a quarter and three quarters of the picture
+                   For Each p In {New Point(box.Width \ 4, box.Height \ 4), New Point(box.Width * 3 \ 4, box.Height * 3 \ 4)}
+                       Mouse(box, "MouseDown", p.X, p.Y)
+                       Mouse(box, "MouseUp", p.X, p.Y)
+                       box.Refresh()
+                   Next
+                   tree.txtEast1.Text = "333000" : tree.txtNorth1.Text = "6581125"
+                   tree.txtEast2.Text = "334000" : tree.txtNorth2.Text = "6580375"
+                   tree.txtName.Text = "Park"
+                   tree.btnsave.PerformClick()
+                   info = Tail(Path.Combine(data, "MapLibFolder", "Park.png"))
+                   Assert.Contains("tEXtNorMax6581500", info)
+                   Assert.Contains("tEXtEastMax334500", info)
+               End Sub)
+        Assert.Equal(2, Ui.Dialogs.Where(Function(d) d.EndsWith("Map saved")).Count())
+    End Sub
+
+    ''' <summary>
+    ''' A recorded project with the library map City added to it and the map window open.
+    ''' </summary>
+    Private Shared Function ProjectWithMap() As Receiver
+        OpenMain()
+        Ui.Run(Sub() AddToLibrary("City"))
+        Dim gps As Receiver = RecordTrack(3300)
+        Ui.Run(Sub()
+                   Main().AddMapToolStripMenuItem.PerformClick()
+                   Dim adder = SerialPortVB.My.MyProject.Forms.Form3
+                   adder.ListBox1.SelectedItem = "City"
+                   adder.Button2.PerformClick()
+                   adder.Close()
+                   Main().Map_on.PerformClick()
+               End Sub)
+        Return gps
+    End Function
+
+    ''' <summary>
+    ''' Where a stored point falls on the map window's picture.
+    ''' </summary>
+    Private Shared Function PixelOf(ByVal box As PictureBox, ByVal north As Long, ByVal east As Long) As PointF
+        Return New PointF(CSng((east - EastMin) / (EastMax - EastMin) * box.Width), CSng((NorthMax - north) / (NorthMax - NorthMin) * box.Height))
+    End Function
+
+    <Fact>
+    Public Sub MapAddedToTheProjectShowsEveryPointWhereItsCoordinatesFall()
+        Using ProjectWithMap()
+            Ui.Run(Sub()
+                       Dim folder As String = ProjectGen.ProjectFolder.Replace("\", "/")
+                       Assert.True(File.Exists(Path.Combine(folder, "Maps", "City.png")))
+                       Dim row = Rows(Path.Combine(folder, "Maps", "M.mdb"), "SELECT MapTi, NorthMax, NorthMin, Eastmin, Eastmax, MH, MW FROM MapInf").Single()
+                       Assert.Equal({"City.png", "6581500", "6580000", "332500", "334500", "300", "400"}, row.Select(Function(v) CStr(v)))
+                       Dim map = SerialPortVB.My.MyProject.Forms.Carta
+                       Assert.True(map.Visible)
+                       Assert.Equal("City.png", ProjectGen.SelectedMapR)
+                       Dim points = Rows(ProjectGen.File_Path, "SELECT XL, YL FROM GPRInf ORDER BY ID")
+                       Assert.Equal(points.Count, ProjectGen.ShowXArray.Length - 1)
+                       For i As Integer = 0 To points.Count - 1
+                           Dim p As PointF = PixelOf(map.PictureBox1, CLng(points(i)(0)), CLng(points(i)(1)))
+                           Assert.InRange(ProjectGen.ShowXArray(i + 1), p.X - 1, p.X + 1)
+                           Assert.InRange(ProjectGen.ShowYArray(i + 1), p.Y - 1, p.Y + 1)
+                       Next
+                   End Sub)
+        End Using
+    End Sub
+
+End Class
