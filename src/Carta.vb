@@ -652,7 +652,7 @@ TestError:
         ReDim ProjectGen.ShowYArray(0)
         ReDim ProjectGen.ShowXArray(0)
 
-        For i As Integer = 1 To UBound(NortArray) - 1
+        For i As Integer = 1 To UBound(NortArray)
 
             EastDB = EastArray(i)
             NorthDB = NortArray(i)
@@ -1323,7 +1323,7 @@ TestError:
             If ProjectGen.ResizeORLoadMap = True Then
 
                 If ProjectGen.TypeM = 0 Then
-                    For BBX = 1 To UBound(ProjectGen.ShowXArray) - 1
+                    For BBX = 1 To UBound(ProjectGen.ShowXArray)
                         X = ProjectGen.ShowXArray(BBX)
                         Y = ProjectGen.ShowYArray(BBX)
 
@@ -1334,7 +1334,7 @@ TestError:
                 End If
 
                 If ProjectGen.TypeM = 1 Then
-                    For BBX = 1 To UBound(ProjectGen.ShowXArray) - 1
+                    For BBX = 1 To UBound(ProjectGen.ShowXArray)
                         X = CSng(ProjectGen.ShowXArray(BBX) - (ProjectGen.Big_el / 2))
                         Y = CSng(ProjectGen.ShowYArray(BBX) - (ProjectGen.Big_el / 2))
                         graphicsObj.DrawEllipse(v, X, Y, ProjectGen.Big_el, ProjectGen.Big_el)
@@ -1347,7 +1347,7 @@ TestError:
                 End If
 
                 If ProjectGen.TypeM = 2 Then
-                    For BBX = 1 To UBound(ProjectGen.ShowXArray) - 1
+                    For BBX = 1 To UBound(ProjectGen.ShowXArray)
                         X = ProjectGen.ShowXArray(BBX)
                         Y = ProjectGen.ShowYArray(BBX)
                         graphicsObj.FillRectangle(SolidC, CSng(X - SelectType), CSng(Y - SelectType), CSng(ProjectGen.Sxx), CSng(ProjectGen.Sxx))
@@ -1356,7 +1356,7 @@ TestError:
                 End If
 
                 If ProjectGen.TypeM = 3 Then
-                    For BBX = 1 To UBound(ProjectGen.ShowXArray) - 1
+                    For BBX = 1 To UBound(ProjectGen.ShowXArray)
                         X = ProjectGen.ShowXArray(BBX)
                         Y = ProjectGen.ShowYArray(BBX)
                         graphicsObj.FillEllipse(SolidC, CSng(X - SelectType), CSng(Y - SelectType), CSng(ProjectGen.Sxx), CSng(ProjectGen.Sxx))
@@ -1465,7 +1465,7 @@ aaa: SolidC.Dispose()
 
         Dim i As Integer = 0
 
-        For i = 0 To UBound(ProjectGen.ShowXArray) - 1
+        For i = 0 To UBound(ProjectGen.ShowXArray)
 
             If ProjectGen.ShowXArray(i) >= e.X - 5 And ProjectGen.ShowXArray(i) <= e.X + 5 Then
                 If Fix(ProjectGen.ShowYArray(i)) >= e.Y - 5 And Fix(ProjectGen.ShowYArray(i)) <= e.Y + 5 Then
@@ -1948,7 +1948,7 @@ ErrorOutput:
 
         PictureBox1.DrawToBitmap(newBMP, New Rectangle(0, 0, bmp_ImWidth, bmp_ImHeight))
 
-        newBMP.Save(ProjectGen.SaveImagePath)
+        newBMP.Save(ProjectGen.SaveImagePath, Imaging.ImageFormat.Bmp)
 
     End Sub
     ''' <summary>

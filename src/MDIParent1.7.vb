@@ -19,7 +19,7 @@ Partial Public Class MDIParent1
             .DefaultExt = "bmp"
             .Filter = "BMP file (*.bmp)|*.bmp|TIFF image (*.tiff;*.tif)|*.tiff;*.tif|Gif file (*.gif)|*.gif|PNG image (*.png)|*.png|JPEG image (*.jpg)|*.jpg"
 
-            .InitialDirectory = ProjectName
+            .InitialDirectory = ProjectFolder
             .FileName = ""
         End With
 
@@ -40,7 +40,7 @@ Partial Public Class MDIParent1
                 Carta.SaveAS_gif()
             End If
 
-            If format = ".tiff" Then
+            If format = ".tiff" Or format = ".tif" Then
                 Carta.SaveAS_tiff()
             End If
 
@@ -217,7 +217,7 @@ Eror_Handler:
             .DefaultExt = "bmp"
             .Filter = "BMP file (*.bmp)|*.bmp|JPEG image (*.jpg)|*.jpg"
 
-            .InitialDirectory = ProjectName
+            .InitialDirectory = ProjectFolder
             .FileName = ""
         End With
 

@@ -93,6 +93,8 @@ Public Class MapTests
                    adder.ListBox1.SelectedItem = "City"
                    adder.Button2.PerformClick()
                    adder.Close()
+                   Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
+                   tree.treeFiles.SelectedNode = tree.treeFiles.Nodes.Find("City.png", True).Single()
                    Main().Map_on.PerformClick()
                End Sub)
         Return gps
@@ -122,6 +124,59 @@ Public Class MapTests
                            Dim p As PointF = PixelOf(map.PictureBox1, CLng(points(i)(0)), CLng(points(i)(1)))
                            Assert.InRange(ProjectGen.ShowXArray(i + 1), p.X - 1, p.X + 1)
                            Assert.InRange(ProjectGen.ShowYArray(i + 1), p.Y - 1, p.Y + 1)
+                       Next
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ClickOnAPointOpensItsMenuWhoseItemsShowAndEditThatPoint()
+        Using ProjectWithMap()
+            Ui.Run(Sub()
+                       Dim map = SerialPortVB.My.MyProject.Forms.Carta
+                       Dim newest = Rows(ProjectGen.File_Path, "SELECT ID, XL, YL, Latitude, Vel FROM GPRInf ORDER BY ID DESC").First()
+                       Dim p As PointF = PixelOf(map.PictureBox1, CLng(newest(1)), CLng(newest(2)))
+                       Mouse(map.PictureBox1, "MouseDown", CInt(p.X), CInt(p.Y), MouseButtons.Right)
+                       Assert.Same(map.mnuObj, map.PictureBox1.ContextMenuStrip)
+                       Assert.False(map.ShowMarkerToolStripMenuItem.Enabled)
+                       map.XYToolStripMenuItem.PerformClick()
+                       Assert.Equal("X :" & CStr(newest(1)) & "; Y :" & CStr(newest(2)), map.lblLL.Text)
+                       map.VelosToolStripMenuItem.PerformClick()
+                       Assert.Equal("Velocity :36 km/h", map.lblLL.Text)
+                       map.LatitudeLongitudeToolStripMenuItem.PerformClick()
+                       Assert.StartsWith("Latitude :" & Format(CDbl(newest(3)), "##.#####"), map.lblLL.Text)
+                       Respond = Function(f)
+                                     Dim notes = TryCast(f, SerialPortVB.Ps_dialog)
+                                     If notes Is Nothing Then Return False
+                                     notes.txtNotes.Text = "Gate"
+                                     notes.OK_Button.PerformClick()
+                                     Return True
+                                 End Function
+                       map.ShowNotesToolStripMenuItem.PerformClick()
+                       Assert.Equal("Gate", CStr(Rows(ProjectGen.File_Path, "SELECT PS FROM GPRInf WHERE ID = " & CStr(newest(0)))(0)(0)))
+                       map.PhotoToolStripMenuItem.PerformClick()
+                   End Sub)
+        End Using
+        Assert.Contains("SerialPortVB: No pictures available", Ui.Dialogs)
+    End Sub
+
+    <Fact>
+    Public Sub MapSavesInEachOfferedFormat()
+        Using ProjectWithMap()
+            Ui.Run(Sub()
+                       Dim folder As String = Path.Combine(Path.GetTempPath(), "spvb-maps-" & Guid.NewGuid().ToString("N"))
+                       Directory.CreateDirectory(folder)
+                       Dim box = SerialPortVB.My.MyProject.Forms.Carta.PictureBox1
+                       Dim signatures As New Dictionary(Of String, String) From {{"bmp", "BM"}, {"tif", "II*"}, {"tiff", "II*"}, {"gif", "GIF8"}, {"png", ChrW(&H89) & "PNG"}, {"jpg", ChrW(&HFF) & ChrW(&HD8)}}
+                       For Each kind In signatures
+                           Dim file As String = Path.Combine(folder, "map." & kind.Key)
+                           PickFile(file)
+                           Main().SaveMapAsToolStripMenuItem.PerformClick()
+                           Dim head() As Byte = IO.File.ReadAllBytes(file).Take(kind.Value.Length).ToArray()
+                           Assert.Equal(kind.Value, New String(head.Select(Function(b) ChrW(b)).ToArray()))
+                           Using saved As New Bitmap(file)
+                               Assert.Equal(box.Size, saved.Size)
+                           End Using
                        Next
                    End Sub)
         End Using
