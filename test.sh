@@ -4,6 +4,8 @@ set -uo pipefail
 cd "$(dirname "$0")"
 dotnet build tests/SerialPortVB.Tests.vbproj -v q -nologo || exit 1
 export MONO_IOMAP=all
+# The viewer stand-ins (stubs/viewers) answer the program's Notepad, explorer, iexplore and help.
+export PATH="$PWD/stubs/viewers:$PATH" MONO_HELP_VIEWER="$PWD/stubs/viewers/viewer"
 xvfb-run -a -s "-screen 0 1280x1024x24" \
   mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
   tests/bin/Debug/net48/SerialPortVB.Tests.dll -noshadow "$@" | tee tests/bin/test-run.log

@@ -14,7 +14,7 @@ Public Class CompressJPEG
 
     Public Sub Load(ByVal filePath As String)
         ' Image.FromFile keeps filePath open while SourceImage is in use.
-        SourceImage = Bitmap.FromFile(filePath)
+        SourceImage = Bitmap.FromFile(filePath.Replace("\", "/"))
     End Sub
     Public Sub Save(ByVal outputFile As String)
 

@@ -211,14 +211,14 @@ Public Class CreateCSV_File
             GPSLong = LonPr(K)
             ' Val reads the leading numeric part of the text and returns 0 when there is none.
             Distans = Val(DistPr(K))
-            ' The Distance column holds the stored text followed by DistString_M. Speed is written
+            ' The Distance column holds the stored text, which carries its unit. Speed is written
             ' as the number returned by Val instead.
-            Dist_Str = DistPr(K) & DistString_M
+            Dist_Str = DistPr(K)
             GPSSpeed = Val(VelPr(K))
             Vel_Str = VelPr(K)
 
-            GPSE = Xpr(K)
-            GPSN = Ypr(K)
+            GPSE = Ypr(K)
+            GPSN = Xpr(K)
             GPSHas = Haslpr(K)
             GPSHae = HaePr(K)
             GPSHeading = Headingpr(K)
@@ -406,12 +406,12 @@ Public Class CreateCSV_File
             GPSLatitude = LatPr(K)
             GPSLong = LonPr(K)
             Distans = Val(DistPr(K))
-            Dist_Str = DistPr(K) & DistString_M
+            Dist_Str = DistPr(K)
             GPSSpeed = Val(VelPr(K))
             Vel_Str = VelPr(K)
 
-            GPSE = Xpr(K)
-            GPSN = Ypr(K)
+            GPSE = Ypr(K)
+            GPSN = Xpr(K)
             GPSHas = Haslpr(K)
             GPSHae = HaePr(K)
             GPSHeading = Headingpr(K)
@@ -476,8 +476,6 @@ Public Class CreateCSV_File
 
         GasitFisier = False
         Nr = 0
-
-        DB_Index = 0
 
         Do Until GasitFisier = True
             Nr = Nr + 1

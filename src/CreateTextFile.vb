@@ -693,9 +693,7 @@ Public Class CreateTextFile
         Dim i As Short
         Dim FileExist As Boolean = 0
         i = 0
-        ' OnlySelected clamps the upper bound only when DB_Index is above zero; it is zeroed here
-        ' at load.
-        DB_Index = 0
+        ' DB_Index, the next point's ID, stays as it is: OnlySelected clamps the upper bound to it.
         While FileExist = 0
             i = i + 1
             TextFileDir = ProjectFolder & "\" & "Reports" & "\" & "TextFile" & i & ".txt"

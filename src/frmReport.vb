@@ -364,9 +364,9 @@ L0:
         content = EditString
         EditString = content.Replace("LongitudeVal", LonRap)
         content = EditString
-        EditString = content.Replace("EastingVal", Xrap)
+        EditString = content.Replace("EastingVal", YRap)
         content = EditString
-        EditString = content.Replace("NorthingVal", YRap)
+        EditString = content.Replace("NorthingVal", Xrap)
         content = EditString
         EditString = content.Replace("HaslVal", HaslRap)
         content = EditString
@@ -416,11 +416,11 @@ L0:
 
             strFilePath = Report_path & "\images\photo.png"
             lngFileFormat = System.Drawing.Imaging.ImageFormat.Png
-            PictureBox2.Image.Save(strFilePath, lngFileFormat)
+            PictureBox2.Image.Save(strFilePath.Replace("\", "/"), lngFileFormat)
 
             strFilePath = Report_path & "\images\test.png"
             lngFileFormat = System.Drawing.Imaging.ImageFormat.Png
-            PictureBox1.Image.Save(strFilePath, lngFileFormat)
+            PictureBox1.Image.Save(strFilePath.Replace("\", "/"), lngFileFormat)
 
             CssChanges()
             ReportHTML()
@@ -462,11 +462,11 @@ L0:
 
             strFilePath = Report_path & "\images\photo.png"
             lngFileFormat = System.Drawing.Imaging.ImageFormat.Png
-            PictureBox2.Image.Save(strFilePath, lngFileFormat)
+            PictureBox2.Image.Save(strFilePath.Replace("\", "/"), lngFileFormat)
 
             strFilePath = Report_path & "\images\test.png"
             lngFileFormat = System.Drawing.Imaging.ImageFormat.Png
-            PictureBox1.Image.Save(strFilePath, lngFileFormat)
+            PictureBox1.Image.Save(strFilePath.Replace("\", "/"), lngFileFormat)
 
             CssChanges()
             ReportHTML()

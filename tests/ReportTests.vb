@@ -1,0 +1,142 @@
+Imports System.IO
+
+''' <summary>
+''' Reports: text and CSV files, the HTML data table, the point report and help, each opened in
+''' its viewer stand-in (stubs/viewers), which records what it was asked to open.
+''' </summary>
+Public Class ReportTests
+
+    Private Shared ReadOnly ViewerLog As String = Path.Combine(Path.GetTempPath(), "spvb-viewer-" & Guid.NewGuid().ToString("N") & ".log")
+
+    Shared Sub New()
+        Environment.SetEnvironmentVariable("VIEWER_LOG", ViewerLog)
+    End Sub
+
+    Private Shared Function Viewed() As String
+        WaitFor(Function() File.Exists(ViewerLog), 3000)
+        Return If(File.Exists(ViewerLog), File.ReadAllText(ViewerLog), "")
+    End Function
+
+    ''' <summary>
+    ''' Ticks every column box of an export dialog, all records, and presses OK.
+    ''' </summary>
+    Private Shared Function AllColumns(Of T As Form)() As Func(Of Form, Boolean)
+        Return Function(f)
+                   If Not TypeOf f Is T Then Return False
+                   For Each box In AllControls(f).OfType(Of CheckBox)()
+                       box.Checked = True
+                   Next
+                   AllControls(f).OfType(Of RadioButton).First(Function(r) r.Text = "All Records").Checked = True
+                   AllControls(f).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    <Fact>
+    Public Sub CsvReportHoldsEachColumnUnderItsHeadingAndKeepsTheNextPointId()
+        OpenMain()
+        Using RecordTrack(2300)
+            Ui.Run(Sub()
+                       Dim nextId As Integer = ProjectGen.DB_Index
+                       Respond = AllColumns(Of SerialPortVB.CreateCSV_File)()
+                       Main().CsvFileFormatToolStripMenuItem.PerformClick()
+                       Assert.Equal(nextId, ProjectGen.DB_Index)
+                       Dim csv As String = Path.Combine(ProjectGen.ProjectFolder.Replace("\", "/"), "Reports", "CsvFile1.csv")
+                       Dim lines() As String = File.ReadAllLines(csv)
+                       Dim heads() As String = lines(0).Split(","c)
+                       Dim stored = Rows(ProjectGen.File_Path, "SELECT ID, XL, YL, Dist FROM GPRInf WHERE ID = 1").Single()
+                       Dim cells() As String = lines.First(Function(l) l.StartsWith("1,")).Split(","c)
+                       Assert.Equal(CStr(stored(1)), cells(Array.IndexOf(heads, "Northing")))
+                       Assert.Equal(CStr(stored(2)), cells(Array.IndexOf(heads, "Easting")))
+                       Assert.Equal(CStr(stored(3)), cells(Array.IndexOf(heads, "Distance")))
+                       Assert.NotEmpty(SerialPortVB.My.MyProject.Forms.frmTree.treeFiles.Nodes.Find("CsvFile1.csv", True))
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TextReportIsWrittenAndOpenedInTheTextViewer()
+        OpenMain()
+        Using RecordTrack(2300)
+            Ui.Run(Sub()
+                       Respond = AllColumns(Of SerialPortVB.CreateTextFile)()
+                       Main().TextFileFormatToolStripMenuItem.PerformClick()
+                       Dim text As String = File.ReadAllText(Path.Combine(ProjectGen.ProjectFolder.Replace("\", "/"), "Reports", "TextFile1.txt"))
+                       Dim stored = Rows(ProjectGen.File_Path, "SELECT XL FROM GPRInf WHERE ID = 1").Single()
+                       Assert.Contains("M.Nr.", text)
+                       Assert.Contains(CStr(stored(0)), text)
+                       Assert.Contains("Report created", text)
+                   End Sub)
+        End Using
+        Assert.Contains("Notepad.exe", Viewed())
+        Assert.Contains("TextFile1.txt", Viewed())
+    End Sub
+
+    <Fact>
+    Public Sub HtmlDataTableIsWrittenAndOpenedInTheBrowser()
+        Dim data As String = OpenMain()
+        Using RecordTrack(2300)
+            Ui.Run(Sub()
+                       Main().DataGridToolStripMenuItem.PerformClick()
+                       Respond = AllColumns(Of SerialPortVB.ReportTabel)()
+                       Main().DataTabelToolStripMenuItem.PerformClick()
+                       Assert.False(SerialPortVB.My.MyProject.Forms.ReportTabel.Visible)
+                       Dim html As String = File.ReadAllText(Path.Combine(data, "MyHTML", "HTMFile.htm"))
+                       For Each row In Rows(ProjectGen.File_Path, "SELECT XL, Vel FROM GPRInf WHERE ID > 0")
+                           Assert.Contains(">" & CStr(row(0)) & "<", html)
+                       Next
+                       Assert.Contains(">36 km/h<", html)
+                   End Sub)
+        End Using
+        Assert.Contains("iexplore.exe file:", Viewed())
+        Assert.Contains("HTMFile.htm", Viewed())
+    End Sub
+
+    <Fact>
+    Public Sub PointReportHoldsThePointsDataMapAndPhotoAndTheTreeListsAndOpensIt()
+        OpenMain()
+        Using RecordTrack(2300)
+            Ui.Run(Sub()
+                       Main().DataGridToolStripMenuItem.PerformClick()
+                       Dim grid = SerialPortVB.My.MyProject.Forms.frmMain.GPSDataGrid
+                       grid.Rows(0).Selected = True
+                       Mouse(grid, "MouseUp", 5, 5)
+                       Respond = Function(f)
+                                     Dim ask = TryCast(f, SerialPortVB.dlgNewProject)
+                                     If ask Is Nothing Then Return False
+                                     ask.txtName.Text = "Gate"
+                                     ask.OK_Button.PerformClick()
+                                     Return True
+                                 End Function
+                       SerialPortVB.My.MyProject.Forms.frmMain.CreateReportToolStripMenuItem.PerformClick()
+                       Dim report As String = Path.Combine(ProjectGen.ProjectFolder.Replace("\", "/"), "Reports", "Gate")
+                       Dim stored = Rows(ProjectGen.File_Path, "SELECT XL, YL, Vel FROM GPRInf WHERE ID = 1").Single()
+                       Dim html As String = File.ReadAllText(Path.Combine(report, "index.htm"))
+                       Assert.Contains("<td>Northing (X)</td><td>" & CStr(stored(0)) & "</td>", html)
+                       Assert.Contains("<td>Easting (Y)</td><td>" & CStr(stored(1)) & "</td>", html)
+                       Assert.Contains("<td>Speed</td><td>36 km/h</td>", html)
+                       Assert.Contains("#FF7733", File.ReadAllText(Path.Combine(report, "rapport.css")))
+                       For Each image In {"test.png", "photo.png"}
+                           Using picture As New Bitmap(Path.Combine(report, "images", image))
+                               Assert.Equal(200, picture.Height)
+                           End Using
+                       Next
+                       Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
+                       tree.treeFiles.SelectedNode = tree.treeFiles.Nodes.Find("Gate.htr", True).Single()
+                       tree.OpenRaportToolStripMenuItem.PerformClick()
+                   End Sub)
+        End Using
+        Assert.Equal(2, Viewed().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Count(Function(l) l.StartsWith("explorer.exe") AndAlso l.Contains("Gate")))
+    End Sub
+
+    <Fact>
+    Public Sub HelpIndexOpensTheHelpFileInTheHelpViewer()
+        OpenMain()
+        Ui.Run(Sub() Main().IndexToolStripMenuItem.PerformClick())
+        Dim help As String = Viewed().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Last(Function(l) l.EndsWith(".chm"))
+        ' the viewer gets the file beside the program that runs (here the test runner)
+        Assert.StartsWith("viewer " & Application.StartupPath, help)
+        Assert.True(File.Exists(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, Path.GetFileName(help.Replace("\", "/")))), help)
+    End Sub
+
+End Class
