@@ -93,6 +93,7 @@ Public Sub Read_dzt_Files()
     Samples_dzt()
 
     Chan_dzt()
+    Range_dzt()
     FFTfor()
     Scan_Sec()
     Scan_Meter()
@@ -524,7 +525,7 @@ Private Sub Sex2SP()
 
     j = 0
 
-    For I = 0 To Array_size - 2 Step 2
+    For I = 0 To Array_size - 1 Step 2
         num1 = DztDataArray(I)
         num2 = DztDataArray(I + 1)
         ' Each pair is an unsigned little-endian 16-bit value shifted by 32768, so bytes 0 and 128

@@ -151,9 +151,10 @@ L0:
         FileOpen(1, SelectedDZT_file, OpenMode.Binary)
 
         ' Near the end of the file the window is moved back so that it still holds ScansBscan
-        ' whole traces.
+        ' whole traces, and FirstScan with it, so that the markers fall on their traces.
         If GSII.Sp_Samples * ScansBscan * 4 + TempFileStart >= LOF(1) Then
             TempLong = LOF(1) - GSII.Sp_Samples * ScansBscan * 4 - 3
+            FirstScan = LOF(1) \ (GSII.Sp_Samples * 4) - ScansBscan + 1
         Else
             TempLong = TempFileStart
         End If

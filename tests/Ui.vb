@@ -34,6 +34,7 @@ Public Module Ui
                                           item.Invoke()
                                       Next
                                   End Sub)
+            AddHandler Application.ThreadException, Sub(o, e) Console.WriteLine("UI THREAD EXCEPTION " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name & ":" & (f.MdiParent Is Nothing) & ":" & f.Visible)) & " " & e.Exception.ToString())
             uiThread.SetApartmentState(ApartmentState.STA)
             uiThread.IsBackground = True
             uiThread.Start()

@@ -1,0 +1,61 @@
+Imports System.IO
+
+''' <summary>
+''' Objects, radar files, the radar unit and the camera.
+''' </summary>
+Public Class RadarCameraTests
+
+    <Fact>
+    Public Sub RadarUnitCheckPassesAtStartAndBeforeEachStoredPoint()
+        OpenMain(Sub(data)
+                     SetIni(data, "GPS.INI", "UseRadar", "1")
+                     SetIni(data, "File.INI", "UseRadar", "1")
+                 End Sub)
+        Ui.Run(Sub() Assert.False(ProjectGen.ErrorConnection))
+        Using RecordTrack(2300)
+            Ui.Run(Sub()
+                       Assert.Equal(1, CInt(ProjectGen.UseRadar))
+                       Assert.True(Rows(ProjectGen.File_Path, "SELECT ID FROM GPRInf").Count >= 2)
+                   End Sub)
+        End Using
+        Assert.Empty(Ui.Dialogs)
+    End Sub
+
+    <Fact>
+    Public Sub RadarFileImportsAndItsBScanShowsTheTracesAtAMarker()
+        OpenMain()
+        Using RecordTrack(3300)
+            Ui.Run(Sub()
+                       PickFile(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "line1.dzt"))
+                       Main().AddDztFileToolStripMenuItem.PerformClick()
+                       Dim files As String = Path.Combine(ProjectGen.ProjectFolder.Replace("\", "/"), "DataFiles")
+                       ' 64 samples of 4 bytes for each trace the import writes
+                       Assert.Equal(599 * 64 * 4, New FileInfo(Path.Combine(files, "line1.sp")).Length)
+                       Assert.Equal({"150", "400"}, File.ReadAllLines(Path.Combine(files, "line1.csv")))
+                       Dim info() As String = File.ReadAllLines(Path.Combine(files, "line1.txt"))
+                       Assert.Equal({"line1.dzt", "15 June 2021, 14:7:36", "64", "16", "32", "20", "50", "600", "2"}, info.Take(9))
+                       ' the last sample of a trace, 16-bit like the others
+                       Using sp As New BinaryReader(File.OpenRead(Path.Combine(files, "line1.sp")))
+                           sp.BaseStream.Position = 63 * 4
+                           Assert.Equal(CSng(Math.Truncate(8000 * Math.Sin(63 * 0.4)) + 5), sp.ReadSingle())
+                       End Using
+                       Assert.Contains(ProjectGen.File_Path & "#", File.ReadAllText(ProjectGen.ProjectFolder.Replace("\", "/") & "/Project1.gpx"))
+                       Assert.NotEmpty(SerialPortVB.My.MyProject.Forms.frmTree.treeFiles.Nodes.Find("line1.sp", True))
+
+                       Main().DataGridToolStripMenuItem.PerformClick()
+                       Dim grid = SerialPortVB.My.MyProject.Forms.frmMain.GPSDataGrid
+                       ' point 2 shows marker 2, trace 400, in the last 500 traces of the file (100 to 599)
+                       grid.Rows(1).Selected = True
+                       Mouse(grid, "MouseUp", 5, 5)
+                       SerialPortVB.My.MyProject.Forms.frmMain.ShowMarkerToolStripMenuItem.PerformClick()
+                       Dim bscan = SerialPortVB.My.MyProject.Forms.dlgDZT
+                       Assert.True(bscan.Visible)
+                       Assert.Equal(400, CInt(SerialPortVB.general.SelectedMarker))
+                       Assert.Equal(New Size(500, 64), bscan.picBscan.Image.Size)
+                       Assert.Equal("Markers: 2", bscan.tsMarkers.Text)
+                       Assert.Equal(100L, bscan.GetType().GetField("FirstScan", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(bscan))
+                   End Sub)
+        End Using
+    End Sub
+
+End Class
