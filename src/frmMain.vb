@@ -433,6 +433,8 @@ Eror:
 
         If CancelMe_RaportName = True Then Exit Sub
         MapReport = SelectedMapR
+        ' The map thumbnail is a snapshot of the open map window; without one the report shows none.
+        If DrawMap <> 1 Then MapReport = ""
         If MapReport <> "" Then
             If DrawMap = 1 Then
                 Carta.GetPictureImage()

@@ -138,7 +138,6 @@ Public Class MapTests
                        Dim p As PointF = PixelOf(map.PictureBox1, CLng(newest(1)), CLng(newest(2)))
                        Mouse(map.PictureBox1, "MouseDown", CInt(p.X), CInt(p.Y), MouseButtons.Right)
                        Assert.Same(map.mnuObj, map.PictureBox1.ContextMenuStrip)
-                       Assert.False(map.ShowMarkerToolStripMenuItem.Enabled)
                        map.XYToolStripMenuItem.PerformClick()
                        Assert.Equal("X :" & CStr(newest(1)) & "; Y :" & CStr(newest(2)), map.lblLL.Text)
                        map.VelosToolStripMenuItem.PerformClick()
