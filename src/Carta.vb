@@ -1161,7 +1161,7 @@ TestError:
         StrObj = StrObK
 
         If File.Exists(StrObj) Then
-            img2 = Image.FromFile(StrObj)
+            img2 = Image.FromFile(StrObj.Replace("\", "/"))
             ObjW = CShort(img2.Width / Koff_x)
             ObjH = CShort(img2.Height / Koff_y)
             If img2 IsNot Nothing Then
@@ -1251,7 +1251,7 @@ TestError:
             Dim FilePathObj As String = ObjPathStr(PointIDsave)
 
             If File.Exists(FilePathObj) Then
-                img2 = Image.FromFile(FilePathObj)
+                img2 = Image.FromFile(FilePathObj.Replace("\", "/"))
                 ObjW = CShort(img2.Width / Koff_x)
                 ObjH = CShort(img2.Height / Koff_y)
 

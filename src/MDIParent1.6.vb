@@ -542,7 +542,7 @@ ErrorHandler:
             ' Image.FromFile holds on workFile is released before the next pass truncates it.
             PictureBox1.Image = New Bitmap(img)
             lngFileFormat = ImageFormat.Png
-            PictureBox1.Image.Save(strFilePath, lngFileFormat)
+            PictureBox1.Image.Save(strFilePath.Replace("\", "/"), lngFileFormat)
             imgO.Images.Add(PictureBox1.Image)
             ' This dispose must come before the next iteration opens workFile with Truncate; while
             ' the image holds the file, that open fails.

@@ -58,4 +58,44 @@ Public Class RadarCameraTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ObjectLibraryShowsInThePaletteAndADigitKeyOnTheMapPlacesAnObject()
+        OpenMain()
+        Ui.Run(Sub() MapTests.AddToLibrary("City"))
+        Using RecordTrack(1300)
+            Ui.Run(Sub()
+                       PickFile(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "signs.ogx"))
+                       Main().Add_Object.PerformClick()
+                       Dim objects As String = Path.Combine(ProjectGen.ProjectFolder.Replace("\", "/"), "Objects")
+                       Assert.True(File.Exists(Path.Combine(objects, "signs.ogx")))
+                       For i As Integer = 1 To 3
+                           Using icon As New Bitmap(Path.Combine(objects, "signs", i & ".png"))
+                               Assert.Equal(New Size(16, 16), icon.Size)
+                           End Using
+                       Next
+                       Dim palette = SerialPortVB.My.MyProject.Forms.Objects
+                       Assert.True(palette.Visible)
+                       Assert.Equal(Color.FromArgb(0, 160, 0).ToArgb(), CType(ProjectGen.PictureObArray(1).Image, Bitmap).GetPixel(8, 8).ToArgb())
+                       Assert.Null(ProjectGen.PictureObArray(3).Image)
+
+                       Main().AddMapToolStripMenuItem.PerformClick()
+                       Dim adder = SerialPortVB.My.MyProject.Forms.Form3
+                       adder.ListBox1.SelectedItem = "City"
+                       adder.Button2.PerformClick()
+                       adder.Close()
+                       Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
+                       tree.treeFiles.SelectedNode = tree.treeFiles.Nodes.Find("City.png", True).Single()
+                       Main().Map_on.PerformClick()
+                       Main().RUN.PerformClick()
+                       Dim map = SerialPortVB.My.MyProject.Forms.Carta
+                       Dim before As Integer = Rows(ProjectGen.File_Path, "SELECT ID FROM GPRInf").Count
+                       map.GetType().GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(map, {New KeyEventArgs(Keys.D1)})
+                       Main().RUN.PerformClick()
+                       Dim placed = Rows(ProjectGen.File_Path, "SELECT ObjectInd, ObjectF FROM GPRInf ORDER BY ID DESC").First()
+                       Assert.Equal(before + 1, Rows(ProjectGen.File_Path, "SELECT ID FROM GPRInf").Count)
+                       Assert.Equal({"signs", "2"}, placed.Select(Function(v) CStr(v)))
+                   End Sub)
+        End Using
+    End Sub
+
 End Class
