@@ -236,13 +236,13 @@ Eror_Handler:
         Photo_path_save = ProjectFolder & "\Reports\t.bmp"
 
         If format = ".bmp" Then
-            PictureBox2.Image.Save(Photo_path_save)
+            PictureBox2.Image.Save(Photo_path_save.Replace("\", "/"), ImageFormat.Bmp)
             File.Copy(Photo_path_save, SFile, True)
         End If
 
         If format = ".jpg" Then
             lngFileFormat = ImageFormat.Jpeg
-            PictureBox2.Image.Save(Photo_path_save, lngFileFormat)
+            PictureBox2.Image.Save(Photo_path_save.Replace("\", "/"), lngFileFormat)
             File.Copy(Photo_path_save, SFile, True)
         End If
 

@@ -98,4 +98,45 @@ Public Class RadarCameraTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CameraWindowShowsAndAPointsPhotoFromTheMapIsSaved()
+        OpenMain(Sub(data) SetIni(data, "File.INI", "UsCamera", "1"))
+        Ui.Run(Sub() MapTests.AddToLibrary("City"))
+        Using RecordTrack(2300)
+            Ui.Run(Sub()
+                       Main().CameraToolStripMenuItem.PerformClick()
+                       Dim photoWindow = SerialPortVB.My.MyProject.Forms.PictureShow
+                       Assert.True(photoWindow.Visible AndAlso ProjectGen.CameraLoad)
+                       Dim frame As Size = photoWindow.PhotoPictureBox.Size
+                       Main().AddMapToolStripMenuItem.PerformClick()
+                       Dim adder = SerialPortVB.My.MyProject.Forms.Form3
+                       adder.ListBox1.SelectedItem = "City"
+                       adder.Button2.PerformClick()
+                       adder.Close()
+                       Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
+                       tree.treeFiles.SelectedNode = tree.treeFiles.Nodes.Find("City.png", True).Single()
+                       Main().Map_on.PerformClick()
+                       Dim map = SerialPortVB.My.MyProject.Forms.Carta
+                       Dim point = Rows(ProjectGen.File_Path, "SELECT XL, YL FROM GPRInf WHERE ID = 1").Single()
+                       Dim x As Integer = CInt((CLng(point(1)) - 332500) / 2000 * map.PictureBox1.Width)
+                       Dim y As Integer = CInt((6581500 - CLng(point(0))) / 1500 * map.PictureBox1.Height)
+                       Mouse(map.PictureBox1, "MouseDown", x, y, MouseButtons.Right)
+                       map.PhotoToolStripMenuItem.PerformClick()
+                       Assert.Equal(frame, photoWindow.PhotoPictureBox.Image.Size)
+                       Dim folder As String = Path.Combine(Path.GetTempPath(), "spvb-photo-" & Guid.NewGuid().ToString("N"))
+                       Directory.CreateDirectory(folder)
+                       For Each kind In {"bmp", "jpg"}
+                           PickFile(Path.Combine(folder, "photo." & kind))
+                           Main().SavePhotoAsToolStripMenuItem.PerformClick()
+                           Using saved As New Bitmap(Path.Combine(folder, "photo." & kind))
+                               Assert.Equal(frame, saved.Size)
+                               Assert.Equal(If(kind = "bmp", Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Jpeg).Guid, saved.RawFormat.Guid)
+                           End Using
+                       Next
+                       Main().CameraToolStripMenuItem.PerformClick()
+                       Assert.False(photoWindow.Visible OrElse ProjectGen.CameraLoad)
+                   End Sub)
+        End Using
+    End Sub
+
 End Class
