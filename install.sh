@@ -8,7 +8,8 @@ cd "$(dirname "$0")"
 if [ "$(id -u)" = 0 ]; then
   apt-get update -q
   DEBIAN_FRONTEND=noninteractive apt-get install -y -q mono-runtime mono-devel libmono-system-windows-forms4.0-cil \
-    libmono-system-web4.0-cil libmono-system-xml-linq4.0-cil libmono-sqlite4.0-cil libsqlite3-0 sqlite3 xvfb xauth socat
+    libmono-system-web4.0-cil libmono-system-xml-linq4.0-cil libmono-sqlite4.0-cil libsqlite3-0 sqlite3 xvfb xauth socat \
+    cups printer-driver-cups-pdf poppler-utils
 fi
 dotnet restore src/SerialPortVB.vbproj
 [ -d tests ] && dotnet restore tests/SerialPortVB.Tests.vbproj

@@ -4,6 +4,12 @@ set -uo pipefail
 cd "$(dirname "$0")"
 dotnet build tests/SerialPortVB.Tests.vbproj -v q -nologo || exit 1
 export MONO_IOMAP=all
+# The printer: CUPS with its PDF printer (cups-pdf writes the pages to ~/PDF), started as root.
+if [ "$(id -u)" = 0 ] && command -v cupsd >/dev/null; then
+  pgrep -x cupsd >/dev/null || cupsd
+  lpstat -p PDF >/dev/null 2>&1 || lpadmin -p PDF -v cups-pdf:/ -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd -E 2>/dev/null
+  lpadmin -d PDF
+fi
 # The viewer stand-ins (stubs/viewers) answer the program's Notepad, explorer, iexplore and help.
 export PATH="$PWD/stubs/viewers:$PATH" MONO_HELP_VIEWER="$PWD/stubs/viewers/viewer"
 xvfb-run -a -s "-screen 0 1280x1024x24" \

@@ -2163,8 +2163,9 @@ ErrorOutput:
 
         Dim LoadedPrintImage As Image = Image.FromFile(strFilePath)
 
-        Ihigh = CLng(PaperSett.PrintableArea.Height)
-        Iwidth = CLng(PaperSett.PrintableArea.Width)
+        ' The paper size, in the same hundredths of an inch: Mono reports no printable area.
+        Ihigh = CLng(PaperSett.PaperSize.Height)
+        Iwidth = CLng(PaperSett.PaperSize.Width)
 
         If Landsc = True Then
             ' In landscape the page height is used as the printed width. With Ihigh 1100, ImgWidth
@@ -2200,7 +2201,8 @@ ErrorOutput:
         End If
 
         e.Graphics.DrawImage(LoadedPrintImage, ImgX, ImgY, ImgWidth, ImgHeight)
-        e.Graphics.Dispose()
+        ' e.Graphics belongs to the print controller, which ends the page with it (disposing it
+        ' here crashes Mono's printing).
 
     End Sub
 

@@ -87,18 +87,23 @@ Public Class MapTests
         OpenMain()
         Ui.Run(Sub() AddToLibrary("City"))
         Dim gps As Receiver = RecordTrack(3300)
-        Ui.Run(Sub()
-                   Main().AddMapToolStripMenuItem.PerformClick()
-                   Dim adder = SerialPortVB.My.MyProject.Forms.Form3
-                   adder.ListBox1.SelectedItem = "City"
-                   adder.Button2.PerformClick()
-                   adder.Close()
-                   Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
-                   tree.treeFiles.SelectedNode = tree.treeFiles.Nodes.Find("City.png", True).Single()
-                   Main().Map_on.PerformClick()
-               End Sub)
+        Ui.Run(AddressOf ShowMapInProject)
         Return gps
     End Function
+
+    ''' <summary>
+    ''' Project ▸ Add Map with the library map City, then the map in the tree and View ▸ Map.
+    ''' </summary>
+    Public Shared Sub ShowMapInProject()
+        Main().AddMapToolStripMenuItem.PerformClick()
+        Dim adder = SerialPortVB.My.MyProject.Forms.Form3
+        adder.ListBox1.SelectedItem = "City"
+        adder.Button2.PerformClick()
+        adder.Close()
+        Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
+        tree.treeFiles.SelectedNode = tree.treeFiles.Nodes.Find("City.png", True).Single()
+        Main().Map_on.PerformClick()
+    End Sub
 
     ''' <summary>
     ''' Where a stored point falls on the map window's picture.
@@ -178,6 +183,36 @@ Public Class MapTests
                            End Using
                        Next
                    End Sub)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The pages the stand-in printer (CUPS' PDF printer, see test.sh) has written.
+    ''' </summary>
+    Public Shared Function PrintedPages() As String()
+        Dim folder As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        Return If(Directory.Exists(folder), Directory.GetFiles(folder, "*.pdf"), New String() {})
+    End Function
+
+    ''' <summary>
+    ''' Answers the print dialog with its print button.
+    ''' </summary>
+    Public Shared Function PrintButton(ByVal f As Form) As Boolean
+        Dim print = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Print" OrElse b.Text.Replace("&", "") = "OK")
+        If print Is Nothing OrElse Not f.Text.Contains("Print") Then Return False
+        print.PerformClick()
+        Return True
+    End Function
+
+    <Fact>
+    Public Sub MapPrintsAPageOnThePrinter()
+        Using ProjectWithMap()
+            Dim before As Integer = PrintedPages().Length
+            Ui.Run(Sub()
+                       Respond = AddressOf PrintButton
+                       Main().MapToolStripMenuItem.PerformClick()
+                   End Sub)
+            Assert.True(WaitFor(Function() PrintedPages().Length > before, 20000), String.Join(" | ", Ui.Dialogs))
         End Using
     End Sub
 

@@ -78,14 +78,7 @@ Public Class RadarCameraTests
                        Assert.Equal(Color.FromArgb(0, 160, 0).ToArgb(), CType(ProjectGen.PictureObArray(1).Image, Bitmap).GetPixel(8, 8).ToArgb())
                        Assert.Null(ProjectGen.PictureObArray(3).Image)
 
-                       Main().AddMapToolStripMenuItem.PerformClick()
-                       Dim adder = SerialPortVB.My.MyProject.Forms.Form3
-                       adder.ListBox1.SelectedItem = "City"
-                       adder.Button2.PerformClick()
-                       adder.Close()
-                       Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
-                       tree.treeFiles.SelectedNode = tree.treeFiles.Nodes.Find("City.png", True).Single()
-                       Main().Map_on.PerformClick()
+                       MapTests.ShowMapInProject()
                        Main().RUN.PerformClick()
                        Dim map = SerialPortVB.My.MyProject.Forms.Carta
                        Dim before As Integer = Rows(ProjectGen.File_Path, "SELECT ID FROM GPRInf").Count
@@ -108,14 +101,7 @@ Public Class RadarCameraTests
                        Dim photoWindow = SerialPortVB.My.MyProject.Forms.PictureShow
                        Assert.True(photoWindow.Visible AndAlso ProjectGen.CameraLoad)
                        Dim frame As Size = photoWindow.PhotoPictureBox.Size
-                       Main().AddMapToolStripMenuItem.PerformClick()
-                       Dim adder = SerialPortVB.My.MyProject.Forms.Form3
-                       adder.ListBox1.SelectedItem = "City"
-                       adder.Button2.PerformClick()
-                       adder.Close()
-                       Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
-                       tree.treeFiles.SelectedNode = tree.treeFiles.Nodes.Find("City.png", True).Single()
-                       Main().Map_on.PerformClick()
+                       MapTests.ShowMapInProject()
                        Dim map = SerialPortVB.My.MyProject.Forms.Carta
                        Dim point = Rows(ProjectGen.File_Path, "SELECT XL, YL FROM GPRInf WHERE ID = 1").Single()
                        Dim x As Integer = CInt((CLng(point(1)) - 332500) / 2000 * map.PictureBox1.Width)
@@ -133,6 +119,10 @@ Public Class RadarCameraTests
                                Assert.Equal(If(kind = "bmp", Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Jpeg).Guid, saved.RawFormat.Guid)
                            End Using
                        Next
+                       Dim printed As Integer = MapTests.PrintedPages().Length
+                       Respond = AddressOf MapTests.PrintButton
+                       Main().PhotoToolStripMenuItem.PerformClick()
+                       Assert.True(WaitFor(Function() MapTests.PrintedPages().Length > printed, 20000))
                        Main().CameraToolStripMenuItem.PerformClick()
                        Assert.False(photoWindow.Visible OrElse ProjectGen.CameraLoad)
                    End Sub)
