@@ -80,6 +80,25 @@ Public Class MapTests
         Assert.Equal(2, Ui.Dialogs.Where(Function(d) d.EndsWith("Map saved")).Count())
     End Sub
 
+    <Fact>
+    Public Sub LibraryGeoreferencesAGeoTiffFromItsTags()
+        Dim data As String = OpenMain()
+        Ui.Run(Sub()
+                   Main().AddMapLibraryToolStripMenuItem.PerformClick()
+                   Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
+                   tree.cmbXYMode.SelectedIndex = 2
+                   ' 40 x 30 pixels of 50 m from 332500 E, 6581500 N (tests/data/geo.tif)
+                   PickFile(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "geo.tif"))
+                   tree.btSelect.PerformClick()
+                   tree.txtName.Text = "Geo"
+                   tree.btnsave.PerformClick()
+                   Dim info As String = Tail(Path.Combine(data, "MapLibFolder", "Geo.png"))
+                   For Each value In {"tEXtNorMax6581500", "tEXtNorMin6580000", "tEXtEastMin332500", "tEXtEastMax334500", "tEXtPH30", "tEXtPW40", "tEXtRe50"}
+                       Assert.Contains(value, info)
+                   Next
+               End Sub)
+    End Sub
+
     ''' <summary>
     ''' A recorded project with the library map City added to it and the map window open.
     ''' </summary>
