@@ -489,6 +489,8 @@ ErrorHandler:
             ObjEnd = ObjectsInLib
             Form2.PB.Minimum = 1
             Form2.PB.Maximum = ObjEnd
+            ' The palette shows this library alone, as frmTree's LoadImageList does.
+            imgO.Images.Clear()
             ReadObj_Image()
         End If
     End Sub

@@ -78,6 +78,7 @@ Public Class RadarCameraTests
                        Assert.Equal(Color.FromArgb(0, 160, 0).ToArgb(), CType(ProjectGen.PictureObArray(1).Image, Bitmap).GetPixel(8, 8).ToArgb())
                        Assert.Null(ProjectGen.PictureObArray(3).Image)
 
+
                        MapTests.ShowMapInProject()
                        Main().RUN.PerformClick()
                        Dim map = SerialPortVB.My.MyProject.Forms.Carta
@@ -87,6 +88,22 @@ Public Class RadarCameraTests
                        Dim placed = Rows(ProjectGen.File_Path, "SELECT ObjectInd, ObjectF FROM GPRInf ORDER BY ID DESC").First()
                        Assert.Equal(before + 1, Rows(ProjectGen.File_Path, "SELECT ID FROM GPRInf").Count)
                        Assert.Equal({"signs", "2"}, placed.Select(Function(v) CStr(v)))
+
+                       ' a second library, whose second picture is yellow, takes the palette over
+                       Dim marks As String = Path.Combine(Path.GetTempPath(), "spvb-marks-" & Guid.NewGuid().ToString("N"), "marks.ogx")
+                       Directory.CreateDirectory(Path.GetDirectoryName(marks))
+                       File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "signs.ogx"), marks)
+                       Using yellow As New Bitmap(16, 16), png As New MemoryStream(), con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & marks)
+                           Graphics.FromImage(yellow).Clear(Color.Yellow)
+                           yellow.Save(png, Imaging.ImageFormat.Png)
+                           con.Open()
+                           Dim cmd As New Mono.Data.Sqlite.SqliteCommand("UPDATE ObjInf SET ObjIm = @p WHERE ID = 2", con)
+                           cmd.Parameters.AddWithValue("@p", png.ToArray())
+                           cmd.ExecuteNonQuery()
+                       End Using
+                       PickFile(marks)
+                       Main().Add_Object.PerformClick()
+                       Assert.Equal(Color.Yellow.ToArgb(), CType(ProjectGen.PictureObArray(1).Image, Bitmap).GetPixel(8, 8).ToArgb())
                    End Sub)
         End Using
     End Sub
