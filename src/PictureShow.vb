@@ -33,7 +33,9 @@ Public Class PictureShow
         Dim img As Image = PhotoPictureBox.Image
         Dim w As Integer = e.MarginBounds.Width
         Dim h As Integer = CInt(w * img.Height / img.Width)
-        e.Graphics.DrawString(ProjectGen.ProjectName, New Drawing.Font("Arial", 14, FontStyle.Regular), Brushes.Black, e.MarginBounds.Left, e.MarginBounds.Top - 40)
+        Using title As New Drawing.Font("Arial", 14, FontStyle.Regular)
+            e.Graphics.DrawString(ProjectGen.ProjectName, title, Brushes.Black, e.MarginBounds.Left, e.MarginBounds.Top - 40)
+        End Using
         e.Graphics.DrawImage(img, e.MarginBounds.Left, e.MarginBounds.Top, w, h)
     End Sub
 End Class

@@ -49,6 +49,10 @@ Public Module Ui
                          Try
                              body()
                              Pump(200)
+                             ' Leaked GDI+ objects are finalized while this thread waits: libgdiplus
+                             ' is not safe against the finalizer thread freeing fonts meanwhile.
+                             GC.Collect()
+                             GC.WaitForPendingFinalizers()
                          Catch ex As Exception
                              failure = ex
                          Finally
