@@ -12,7 +12,7 @@ if [ "$(id -u)" = 0 ] && command -v cupsd >/dev/null; then
 fi
 # The viewer stand-ins (stubs/viewers) answer the program's Notepad, explorer, iexplore and help.
 export PATH="$PWD/stubs/viewers:$PATH" MONO_HELP_VIEWER="$PWD/stubs/viewers/viewer"
-xvfb-run -a -s "-screen 0 1280x1024x24" \
+timeout 2400 xvfb-run -a -s "-screen 0 1280x1024x24" \
   mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
   tests/bin/Debug/net48/SerialPortVB.Tests.dll -noshadow "$@" | tee tests/bin/test-run.log
 rc=${PIPESTATUS[0]}
