@@ -465,7 +465,7 @@ ERR_Handler:
         ReadGPX_file()
 
         For ik = 0 To UBound(DBnames)
-            If ProjectGen.File_Path = DBnames(ik) Then
+            If ProjectGen.File_Path.Replace("\", "/") = Replace(DBnames(ik), "\", "/") Then
                 SelectedSPnames = SPnames(ik)
                 If MsgBox("This Database already has data file.Delete it?", MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
                     MsgBox(SelectedSPnames)

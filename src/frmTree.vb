@@ -1743,7 +1743,7 @@ L0:
         ' Links the chosen database to its .sp data set through the parallel DBnames and SPnames
         ' lists. DataSP stays False if none matches.
         For i As Integer = 0 To UBound(DBnames)
-            If File_Path = DBnames(i) Then
+            If File_Path.Replace("\", "/") = Replace(DBnames(i), "\", "/") Then
                 Sp_name = SPnames(i)
                 DataSP = True
                 csvFile = Sp_name.Replace(".sp", ".csv")

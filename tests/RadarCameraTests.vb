@@ -54,6 +54,18 @@ Public Class RadarCameraTests
                        Assert.Equal(New Size(500, 64), bscan.picBscan.Image.Size)
                        Assert.Equal("Markers: 2", bscan.tsMarkers.Text)
                        Assert.Equal(100L, bscan.GetType().GetField("FirstScan", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(bscan))
+
+                       ' the project opened again finds its radar file and markers through the .gpx
+                       Dim gpx As String = ProjectGen.ProjectFolder.Replace("\", "/") & "/Project1.gpx"
+                       Main().NewProjectToolStripMenuItem.PerformClick()
+                       SerialPortVB.general.Amount_Markers = 0
+                       SerialPortVB.general.SelectedDZT_file = ""
+                       ReDim SerialPortVB.general.SpMarkers(0)
+                       PickFile(gpx)
+                       Main().OpenToolStripButton.PerformClick()
+                       Assert.EndsWith("line1.sp", SerialPortVB.general.SelectedDZT_file)
+                       Assert.Equal(2, CInt(SerialPortVB.general.Amount_Markers))
+                       Assert.Equal({150L, 400L}, SerialPortVB.general.SpMarkers.Take(2))
                    End Sub)
         End Using
     End Sub
