@@ -34,7 +34,8 @@ Public Module Ui
                                           item.Invoke()
                                       Next
                                   End Sub)
-            AddHandler Application.ThreadException, Sub(o, e) Console.WriteLine("UI THREAD EXCEPTION " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name & ":" & (f.MdiParent Is Nothing) & ":" & f.Visible)) & " " & e.Exception.ToString())
+            ' Mono hands an exception in a window's message handling here; it is shown in the output.
+            AddHandler Application.ThreadException, Sub(o, e) Console.WriteLine("UI thread exception: " & e.Exception.ToString())
             uiThread.SetApartmentState(ApartmentState.STA)
             uiThread.IsBackground = True
             uiThread.Start()
