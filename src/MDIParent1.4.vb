@@ -600,6 +600,8 @@ SerialPortError:
             Dim frmChild As Form
             Dim SourceFile As String = oFDialog.FileName
             ProjectFolder = My.Computer.FileSystem.GetParentPath(SourceFile)
+            ' The camera's frame goes here before it is stored, as for a new project (CreateDir).
+            TempDirPath = ProjectFolder & "\Database"
 
             STR = My.Computer.FileSystem.GetName(SourceFile)
 

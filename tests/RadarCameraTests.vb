@@ -154,6 +154,18 @@ Public Class RadarCameraTests
                        Assert.True(WaitFor(Function() MapTests.PrintedPages().Length > printed, 20000))
                        Main().CameraToolStripMenuItem.PerformClick()
                        Assert.False(photoWindow.Visible OrElse ProjectGen.CameraLoad)
+
+                       ' the project opened again stores its camera frames in its own Database folder
+                       Dim folder2 As String = ProjectGen.ProjectFolder.Replace("\", "/")
+                       Main().NewProjectToolStripMenuItem.PerformClick()
+                       File.Delete(folder2 & "/Database/gps.bmp")
+                       PickFile(folder2 & "/Project1.gpx")
+                       Main().OpenToolStripButton.PerformClick()
+                       ProjectGen.UsCamera = 1
+                       Main().RUN.PerformClick()
+                       Pump(1300)
+                       Main().RUN.PerformClick()
+                       Assert.True(File.Exists(folder2 & "/Database/gps.bmp"))
                    End Sub)
         End Using
     End Sub
