@@ -606,7 +606,11 @@ ErrHand:
         ' check covers closing before StartAplicationX has created it.
         If IsNothing(objParser) = False Then objParser.Dispose()
         SaveToINI()
+        ' The child windows close first: Mono fails on a child closed after its parent. Then
         ' ExitThread closes the other windows once; under Mono, Exit raises this Closing again.
+        For Each child As Form In Me.MdiChildren
+            child.Close()
+        Next
         Application.ExitThread()
     End Sub
     ''' <summary>

@@ -665,11 +665,9 @@ SerialPortError:
                 End If
             End If
 
-            ' Both are cleared after the map may already have been shown, so Carta can be visible
-            ' while DrawMap is 0. The next map click then takes the show branch, and a later INI
-            ' save writes 0 for both.
+            ' The camera starts off; DrawMap keeps the map window's state, so the next map click
+            ' closes a map shown here.
             UsCamera = 0
-            DrawMap = 0
 
             ResizeORLoadMap = True
 

@@ -235,4 +235,19 @@ Public Class MapTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ProjectClosedWithItsMapOpenOpensWithTheMapAndTheMapButtonClosesIt()
+        Using ProjectWithMap()
+            Ui.Run(Sub()
+                       Dim gpx As String = ProjectGen.ProjectFolder.Replace("\", "/") & "/Project1.gpx"
+                       Main().NewProjectToolStripMenuItem.PerformClick()
+                       PickFile(gpx)
+                       Main().OpenToolStripButton.PerformClick()
+                       Assert.True(SerialPortVB.My.MyProject.Forms.Carta.Visible)
+                       Main().Map_on.PerformClick()
+                       Assert.False(SerialPortVB.My.MyProject.Forms.Carta.Visible)
+                   End Sub)
+        End Using
+    End Sub
+
 End Class
