@@ -127,15 +127,6 @@ Namespace Global.GpsToolsNET
     End Class
 
     Public Class Quality
-        Public ReadOnly Property PDOP As Double
-        Public ReadOnly Property HDOP As Double
-        Public ReadOnly Property VDOP As Double
-
-        Friend Sub New(ByVal pdop As Double, ByVal hdop As Double, ByVal vdop As Double)
-            Me.PDOP = pdop
-            Me.HDOP = hdop
-            Me.VDOP = vdop
-        End Sub
     End Class
 
     Public Class Satellite
@@ -353,7 +344,7 @@ Namespace Global.GpsToolsNET
                     If Due(GpsFixEvent) Then Raise(Sub() RaiseEvent OnGpsFix(fix))
                 Case "GSA"
                     fixType = CInt(Number(Field(f, 2)))
-                    Dim q As New Quality(Number(Field(f, 15)), Number(Field(f, 16)), Number(Field(f, 17)))
+                    Dim q As New Quality()
                     Raise(Sub() RaiseEvent OnQuality(q))
                 Case "GSV"
                     If Field(f, 2) = "1" Then inView = New List(Of Satellite)
