@@ -22,12 +22,17 @@ Public Class Receiver
         Dim track As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "track.nmea")
         Dim lines() As String = IO.File.ReadAllLines(track)
         If change IsNot Nothing Then lines = lines.Select(Function(l) Sentence(change(l.Substring(1, l.IndexOf("*"c) - 1)))).ToArray()
+        ' One writer for the whole track, shared with the program's reader.
+        Dim writer As New FileStream(file, FileMode.Append, FileAccess.Write, FileShare.ReadWrite)
         player = New Thread(Sub()
                                 For i As Integer = 0 To lines.Length - 1 Step 6
                                     If stopped Then Exit For
-                                    IO.File.AppendAllText(file, String.Join(vbCrLf, lines, i, 6) & vbCrLf)
+                                    Dim epoch() As Byte = Text.Encoding.ASCII.GetBytes(String.Join(vbCrLf, lines, i, 6) & vbCrLf)
+                                    writer.Write(epoch, 0, epoch.Length)
+                                    writer.Flush()
                                     Thread.Sleep(intervalMs)
                                 Next
+                                writer.Dispose()
                             End Sub) With {.IsBackground = True}
         player.Start()
     End Sub
