@@ -27,6 +27,7 @@ Public Class StartTests
                                             gate.Close()
                                         End Sub
                    CloseAll()
+                   AddHandler SerialPortVB.My.MyProject.Forms.SplashScreen1.VisibleChanged, Sub(s, e) If CType(s, Form).Visible Then seen.Add("SplashScreen1")
                    act.Start()
                    SerialPortVB.Module1.Main()
                End Sub)
