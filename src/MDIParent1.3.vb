@@ -584,6 +584,8 @@ ErrHand:
         ByMeters = 300
         UseRadar = 0
         TrigerValue = 100
+        DatumValue = 5
+        Bound = 1
         LengthSyst = 1
         VelSyst = 1
         LLShow = 2

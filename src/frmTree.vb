@@ -1728,6 +1728,7 @@ L0:
 
         On Error GoTo L0
         ResizeORLoadMap = True
+        FileNameS = SelectedNode.Replace(".mdb", ".INI")
         FileINIDir = ProjectFolder & "\Database\" & FileNameS
         DaB_name = FileNameS ' choosen file name
         MDIParent1.ReadPrINI() ' DaB_name ==> Project INI file
