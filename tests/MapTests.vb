@@ -159,8 +159,12 @@ Public Class MapTests
             Ui.Run(Sub()
                        Dim map = SerialPortVB.My.MyProject.Forms.Carta
                        Dim newest = Rows(ProjectGen.File_Path, "SELECT ID, XL, YL, Latitude, Vel FROM GPRInf ORDER BY ID DESC").First()
-                       Dim p As PointF = PixelOf(map.PictureBox1, CLng(newest(1)), CLng(newest(2)))
-                       Mouse(map.PictureBox1, "MouseDown", CInt(p.X), CInt(p.Y), MouseButtons.Right)
+                       ' A click selects the earliest point within 5 pixels, so it lands on the newest
+                       ' point's column and 5 rows beyond it, away from the point before.
+                       Dim last As Integer = UBound(ProjectGen.ShowXArray)
+                       Dim y As Integer = CInt(Fix(ProjectGen.ShowYArray(last)))
+                       y += 5 * Math.Sign(y - Fix(ProjectGen.ShowYArray(last - 1)))
+                       Mouse(map.PictureBox1, "MouseDown", CInt(ProjectGen.ShowXArray(last)), y, MouseButtons.Right)
                        Assert.Same(map.mnuObj, map.PictureBox1.ContextMenuStrip)
                        map.XYToolStripMenuItem.PerformClick()
                        Assert.Equal("X :" & CStr(newest(1)) & "; Y :" & CStr(newest(2)), map.lblLL.Text)
