@@ -684,8 +684,8 @@ SerialPortError:
             DataSP = False
             ' The loop does not stop at a match, so if File_Path appears more than once the last
             ' SPnames entry wins. Paths are compared whatever their separators (a folder chosen in
-            ' the dialog under Mono comes with "/"). SPnames must be at least as long as DBnames. UBound raises an
-            ' error if DBnames is Nothing, and this handler has no error handling.
+            ' the dialog under Mono comes with "/"). SPnames must be at least as long as DBnames.
+            ' UBound raises an error if DBnames is Nothing, and this handler has no error handling.
             For index = 0 To UBound(DBnames)
                 If File_Path.Replace("\", "/") = Replace(DBnames(index), "\", "/") Then
                     Sp_name = SPnames(index)

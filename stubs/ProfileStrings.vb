@@ -5,10 +5,10 @@
 Imports System.IO
 
 Public Module ProfileStrings
-    Private ReadOnly Ansi As New Text.UTF8Encoding(False)
+    Private ReadOnly FileEncoding As New Text.UTF8Encoding(False)
 
     Private Function ReadLines(ByVal fileName As String) As List(Of String)
-        If File.Exists(fileName) Then Return New List(Of String)(File.ReadAllLines(fileName, Ansi))
+        If File.Exists(fileName) Then Return New List(Of String)(File.ReadAllLines(fileName, FileEncoding))
         Return New List(Of String)
     End Function
 
@@ -77,7 +77,7 @@ Public Module ProfileStrings
                 lines.Add("[" & lpApplicationName & "]")
                 lines.Add(line)
             End If
-            File.WriteAllLines(lpFileName, lines.ToArray(), Ansi)
+            File.WriteAllLines(lpFileName, lines.ToArray(), FileEncoding)
             Return 1
         Catch ex As IOException
             Return 0
