@@ -133,10 +133,10 @@ Public Class Carta
     ''' BestResFind.
     ''' </summary>
     Public Sub FindMap()
-        ' Returns at once when there is no fix yet (both coordinates 0) or while a map is being
-        ' resized or loaded.
+        ' Returns at once when there is no fix yet (both coordinates 0) or while a chosen map is
+        ' being resized or loaded; with no map chosen, as after a run stops, it still looks.
         If ProjectGen.NorthingX = 0 And ProjectGen.EastingY = 0 Then Exit Sub
-        If ProjectGen.ResizeORLoadMap Then Exit Sub
+        If ProjectGen.ResizeORLoadMap And ProjectGen.SelectedMapR <> "" Then Exit Sub
 
         NameArray = New String(0) {}
         ResArray = New String(0) {}
@@ -505,21 +505,19 @@ Public Class Carta
             ' raises an error, which this method does not catch.
             ObjNrArray(NrOb) = CShort(CStr(objDataReader("ObjectF")))
             ReDim Preserve ObjPathStr(NrOb)
-            ObjPathStr(NrOb) = FilePathObj
 
             ' "N/A" in ObjectInd marks a point without an object; DeleteObject writes this value.
             If ObjIndArray(NrOb) <> "N/A" Then
                 ' An icon lives at ProjectFolder\Objects\<ObjectInd>\<ObjectF>.png, and a point
                 ' counts only when that file exists.
                 FilePathObj = ProjectGen.ProjectFolder & "\Objects\" & ObjIndArray(NrOb) & "\" & CStr(ObjNrArray(NrOb)) & ".png"
+                ObjPathStr(NrOb) = FilePathObj
                 If File.Exists(FilePathObj) Then
-                    ' Here the first icon ID goes to index 1, and index 0 keeps the 0 from the
-                    ' ReDim above.
-                    Ind = Ind + 1
-
+                    ' From index 0 as in Resize_Recalculate, each entry the point's place in read order.
                     ReDim Preserve DBIndArray(Ind)
 
-                    DBIndArray(Ind) = CType(MyID, Short)
+                    DBIndArray(Ind) = CType(NrOb, Short)
+                    Ind = Ind + 1
                 End If
             End If
         End While
@@ -584,19 +582,20 @@ Public Class Carta
             ReDim Preserve ObjNrArray(NrOb)
             ObjNrArray(NrOb) = CShort(CStr(objDataReader("ObjectF")))
             ReDim Preserve ObjPathStr(NrOb)
-            ObjPathStr(NrOb) = FilePathObj
 
 
             If ObjIndArray(NrOb) <> "N/A" Then
 
                 ProjectGen.ShowObject = True
                 FilePathObj = ProjectGen.ProjectFolder & "\Objects\" & ObjIndArray(NrOb) & "\" & CStr(ObjNrArray(NrOb)) & ".png"
+                ObjPathStr(NrOb) = FilePathObj
 
                 If File.Exists(FilePathObj) Then
                     ' DBIndArray is filled from index 0 here, matching updateImage's loop over 0
-                    ' to DrawingObj - 1.
+                    ' to DrawingObj - 1. It holds the point's place in read order (from 1), the
+                    ' index of ObjPathStr, ShowXArray and ShowYArray.
                     ReDim Preserve DBIndArray(Ind)
-                    DBIndArray(Ind) = CType(MyID, Short)
+                    DBIndArray(Ind) = CType(NrOb, Short)
 
                     Ind = Ind + 1
                 End If
@@ -1244,9 +1243,7 @@ TestError:
 
 
         For i As Integer = 0 To ProjectGen.DrawingObj - 1
-            ' The database ID is used directly as the index into ObjPathStr and ShowXArray, which
-            ' are filled in read order. Icons land on their points only while IDs run 1, 2, 3 in
-            ' the order GPRInf returns its rows.
+            ' The point's place in read order indexes ObjPathStr and ShowXArray alike.
             Dim PointIDsave As Integer = DBIndArray(i)
             Dim FilePathObj As String = ObjPathStr(PointIDsave)
 
@@ -1652,7 +1649,7 @@ aaa: SolidC.Dispose()
         If Obj_to_Delete > 0 Then
             If SelectedIndex <> 0 Then
                 For i As Integer = 0 To UBound(DBIndArray)
-                    If DBIndArray(i) = SelectedIndex Then
+                    If DBIndArray(i) = SelectedIndex_Map Then
                         The_Index = i
                         DeleteObject()
                         MsgBox(SelectedIndex)
@@ -2075,7 +2072,7 @@ ErrorOutput:
 
         ProjectGen.ReportMap_name = ProjectGen.ProjectFolder & "\Maps\T.bmp"
 
-        newBMP.Save(ProjectGen.ReportMap_name)
+        newBMP.Save(ProjectGen.ReportMap_name.Replace("\", "/"))
 
 
 

@@ -535,7 +535,7 @@ SerialPortError:
     ''' <summary>
     ''' Show/Hide Carta Form Menu Action
     ''' </summary>
-    Private Sub MapToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MapToolStripMenuItem1.Click
+    Private Sub MapToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Dim frmChild As New Form
         ' Each branch flips DrawMap, so the Exit Sub keeps the second test from undoing the first.

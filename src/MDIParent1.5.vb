@@ -260,6 +260,8 @@ FelKod:
         ProjectGen.FirstDB = ""
         ProjectGen.File_Path = ""
         ProjectGen.TempDirPath = ""
+        ' The closed project's map is not chosen in the next one, so FindMap chooses there.
+        ProjectGen.SelectedMapR = ""
 
         NewToolStripMenuItem1.Enabled = True
         OpenAnalProjectToolStripMenuItem.Enabled = True
@@ -333,7 +335,7 @@ FelKod:
         End If
     End Sub
 
-    Private Sub Map_on_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Map_on.Click
+    Private Sub Map_on_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Map_on.Click, MapToolStripMenuItem1.Click
         Dim hei_ratio As Single
         If ProjectFolder = "" Then
             MsgBox("Create/Open Project", MsgBoxStyle.Critical, "GeoPointerX ®")

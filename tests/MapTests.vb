@@ -111,7 +111,7 @@ Public Class MapTests
     End Function
 
     ''' <summary>
-    ''' Project ▸ Add Map with the library map City, then the map in the tree and View ▸ Map.
+    ''' Project ▸ Add Map with the library map City, then the toolbar's Map View.
     ''' </summary>
     Public Shared Sub ShowMapInProject()
         Main().AddMapToolStripMenuItem.PerformClick()
@@ -119,8 +119,6 @@ Public Class MapTests
         adder.ListBox1.SelectedItem = "City"
         adder.Button2.PerformClick()
         adder.Close()
-        Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
-        tree.treeFiles.SelectedNode = tree.treeFiles.Nodes.Find("City.png", True).Single()
         Main().Map_on.PerformClick()
     End Sub
 
@@ -149,6 +147,11 @@ Public Class MapTests
                            Assert.InRange(ProjectGen.ShowXArray(i + 1), p.X - 1, p.X + 1)
                            Assert.InRange(ProjectGen.ShowYArray(i + 1), p.Y - 1, p.Y + 1)
                        Next
+                       ' View ▸ Map closes the window and opens it again on the same map
+                       Main().MapToolStripMenuItem1.PerformClick()
+                       Main().MapToolStripMenuItem1.PerformClick()
+                       Assert.Equal("City.png", SerialPortVB.My.MyProject.Forms.Carta.Text)
+                       Assert.NotNull(SerialPortVB.My.MyProject.Forms.Carta.PictureBox1.Image)
                    End Sub)
         End Using
     End Sub
@@ -182,9 +185,65 @@ Public Class MapTests
                        map.ShowNotesToolStripMenuItem.PerformClick()
                        Assert.Equal("Gate", CStr(Rows(ProjectGen.File_Path, "SELECT PS FROM GPRInf WHERE ID = " & CStr(newest(0)))(0)(0)))
                        map.PhotoToolStripMenuItem.PerformClick()
+
+                       ' the point's report shows the map (light yellow, not the grey no-map picture) and the point's red cross
+                       Respond = Function(f)
+                                     Dim ask = TryCast(f, SerialPortVB.dlgNewProject)
+                                     If ask Is Nothing Then Return False
+                                     ask.txtName.Text = "Gate"
+                                     ask.OK_Button.PerformClick()
+                                     Return True
+                                 End Function
+                       map.CreateReportToolStripMenuItem.PerformClick()
+                       Using thumb As New Bitmap(Path.Combine(ProjectGen.ProjectFolder.Replace("\", "/"), "Reports", "Gate", "images", "test.png"))
+                           Dim corner As Color = thumb.GetPixel(2, 2)
+                           Assert.True(corner.R > 245 AndAlso corner.B < 235, corner.ToString())
+                           Assert.Contains(Enumerable.Range(0, thumb.Width * thumb.Height).Select(Function(i) thumb.GetPixel(i Mod thumb.Width, i \ thumb.Width)), Function(c) c.R > 200 AndAlso c.G < 80)
+                       End Using
                    End Sub)
         End Using
         Assert.Contains("SerialPortVB: No pictures available", Ui.Dialogs)
+    End Sub
+
+    <Fact>
+    Public Sub ObjectsAreDrawnOnTheirOwnPointsAndDeleteObjRemovesThatPointsPicture()
+        OpenMain()
+        Ui.Run(Sub() AddToLibrary("City"))
+        Using New Receiver(200)
+            Ui.Run(Sub()
+                       NewProject()
+                       Main().GPS_off.PerformClick()
+                       Assert.True(WaitFor(Function() ProjectGen.GPSConnected AndAlso ProjectGen.NorthingX <> 0, 5000))
+                       PickFile(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "signs.ogx"))
+                       Main().Add_Object.PerformClick()
+                       ShowMapInProject()
+                       Dim map = SerialPortVB.My.MyProject.Forms.Carta
+                       ' only the keys store points, 20 pixels apart: pictures 1, 2 and 3 (red, green, blue)
+                       ProjectGen.BySec = 60
+                       Main().RUN.PerformClick()
+                       For Each key In {Keys.D0, Keys.D1, Keys.D2}
+                           map.GetType().GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(map, {New KeyEventArgs(key)})
+                           Pump(2000)
+                       Next
+                       Main().RUN.PerformClick()
+                       Dim points = Rows(ProjectGen.File_Path, "SELECT XL, YL FROM GPRInf ORDER BY ID")
+                       Dim shown = Function(i As Integer)
+                                       Dim image = CType(map.PictureBox1.Image, Bitmap)
+                                       Dim x As Integer = CInt((CLng(points(i)(1)) - EastMin) / (EastMax - EastMin) * image.Width)
+                                       Dim y As Integer = CInt((NorthMax - CLng(points(i)(0))) / (NorthMax - NorthMin) * image.Height)
+                                       Return image.GetPixel(x, y).ToArgb()
+                                   End Function
+                       Dim colours() As Integer = {Color.Red.ToArgb(), Color.FromArgb(0, 160, 0).ToArgb(), Color.Blue.ToArgb()}
+                       Assert.Equal(colours, {shown(0), shown(1), shown(2)})
+
+                       Dim p As PointF = PixelOf(map.PictureBox1, CLng(points(1)(0)), CLng(points(1)(1)))
+                       Mouse(map.PictureBox1, "MouseDown", CInt(p.X), CInt(p.Y), MouseButtons.Right)
+                       map.DeleteObjToolStripMenuItem.PerformClick()
+                       Assert.Equal("N/A", CStr(Rows(ProjectGen.File_Path, "SELECT ObjectInd FROM GPRInf WHERE ID = 1")(0)(0)))
+                       Assert.Equal(Color.LightYellow.ToArgb(), shown(1))
+                       Assert.Equal({colours(0), colours(2)}, {shown(0), shown(2)})
+                   End Sub)
+        End Using
     End Sub
 
     <Fact>
@@ -248,6 +307,8 @@ Public Class MapTests
                        PickFile(gpx)
                        Main().OpenToolStripButton.PerformClick()
                        Assert.True(SerialPortVB.My.MyProject.Forms.Carta.Visible)
+                       Assert.Equal("City.png", SerialPortVB.My.MyProject.Forms.Carta.Text)
+                       Assert.Equal(Rows(ProjectGen.File_Path, "SELECT ID FROM GPRInf").Count, ProjectGen.ShowXArray.Length - 1)
                        Main().Map_on.PerformClick()
                        Assert.False(SerialPortVB.My.MyProject.Forms.Carta.Visible)
                    End Sub)
