@@ -337,7 +337,7 @@ Public Sub ReadData_DZT()
     FileOpen(10, Path_csv, OpenMode.Append)
     Dim ValFin As Single
     Dim PresMarR, PresMarN As Single
-    For I = 0 To Sp_Amount - 2
+    For I = 0 To Sp_Amount - 1
 
         Application.DoEvents()
         ' DoEvents lets the dialog set StopLoad. Leaving the loop early still runs the marker

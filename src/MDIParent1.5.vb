@@ -187,6 +187,9 @@ Partial Public Class MDIParent1
 
             ProjectFolder = SaveFileDialog1.FileName
             File_Path = ProjectFolder + "\Database\" + AktivDB_Name
+            ' The project INI and the camera's frame move with the folder.
+            FileINIDir = ProjectFolder + "\Database\" + AktivDB_Name.Replace(".mdb", ".INI")
+            TempDirPath = ProjectFolder + "\Database"
             ' Replace removes every ".gpx" in the name, not only the ending.
             Dim TTT As String = ProjectFile2.Replace(".gpx", "")
             ProjectName = TTT

@@ -265,8 +265,9 @@ Public Class ReportTabel
         Try
             Dim Info As System.Diagnostics.ProcessStartInfo = New System.Diagnostics.ProcessStartInfo
             Info.FileName = "iexplore.exe"
-            ' The "file:" prefix makes Internet Explorer open the path as a local URL.
-            Info.Arguments = "file:" & DataRaportPath
+            ' The "file:" prefix makes Internet Explorer open the path as a local URL. The path is
+            ' quoted, as in the other viewer calls, so that it is handed on whole.
+            Info.Arguments = "file:""" & DataRaportPath & """"
             Info.WindowStyle = ProcessWindowStyle.Maximized
             Info.UseShellExecute = True
             System.Diagnostics.Process.Start(Info)

@@ -58,7 +58,8 @@ L0:
         If ScansBscan <= GSII.Sp_Amount Then TempAmount = GSII.Sp_Samples * ScansBscan
         If ScansBscan > GSII.Sp_Amount Then TempAmount = GSII.Sp_Amount - 1
 
-        ReDim BscanArray(TempAmount)
+        ' Exactly TempAmount values, so that a window that ends with the file reads no further.
+        ReDim BscanArray(TempAmount - 1)
         bmpWidth = ScansBscan
         height_b = ScansBscan
         Siz = bmpWidth * GSII.Sp_Samples
@@ -153,7 +154,7 @@ L0:
         ' Near the end of the file the window is moved back so that it still holds ScansBscan
         ' whole traces, and FirstScan with it, so that the markers fall on their traces.
         If GSII.Sp_Samples * ScansBscan * 4 + TempFileStart >= LOF(1) Then
-            TempLong = LOF(1) - GSII.Sp_Samples * ScansBscan * 4 - 3
+            TempLong = LOF(1) - GSII.Sp_Samples * ScansBscan * 4 + 1
             FirstScan = LOF(1) \ (GSII.Sp_Samples * 4) - ScansBscan + 1
         Else
             TempLong = TempFileStart
@@ -161,9 +162,8 @@ L0:
         FileGet(1, BscanArray, TempLong)
         FileClose(1)
 
-        ' ReDim x(n) holds n + 1 elements, so stopping at UBound - 1 converts exactly TempAmount
-        ' values.
-        For I = 0 To UBound(BscanArray) - 1
+        ' BscanArray holds exactly TempAmount values.
+        For I = 0 To UBound(BscanArray)
 
             Temp_Data = BscanArray(I)
             'This value contains data for pixel

@@ -187,15 +187,9 @@ Public Class MapTests
                        map.PhotoToolStripMenuItem.PerformClick()
 
                        ' the point's report shows the map (light yellow, not the grey no-map picture) and the point's red cross
-                       Respond = Function(f)
-                                     Dim ask = TryCast(f, SerialPortVB.dlgNewProject)
-                                     If ask Is Nothing Then Return False
-                                     ask.txtName.Text = "Gate"
-                                     ask.OK_Button.PerformClick()
-                                     Return True
-                                 End Function
+                       Respond = ReportTests.ReportName("Corner")
                        map.CreateReportToolStripMenuItem.PerformClick()
-                       Using thumb As New Bitmap(Path.Combine(ProjectGen.ProjectFolder.Replace("\", "/"), "Reports", "Gate", "images", "test.png"))
+                       Using thumb As New Bitmap(Path.Combine(ProjectGen.ProjectFolder.Replace("\", "/"), "Reports", "Corner", "images", "test.png"))
                            Dim corner As Color = thumb.GetPixel(2, 2)
                            Assert.True(corner.R > 245 AndAlso corner.B < 235, corner.ToString())
                            Assert.Contains(Enumerable.Range(0, thumb.Width * thumb.Height).Select(Function(i) thumb.GetPixel(i Mod thumb.Width, i \ thumb.Width)), Function(c) c.R > 200 AndAlso c.G < 80)

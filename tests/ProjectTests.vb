@@ -88,10 +88,12 @@ Public Class ProjectTests
                    Assert.True(File.Exists(Path.Combine(survey, "Survey.gpx")))
                    Assert.False(Directory.Exists(folder))
                    Assert.Equal("Survey", ProjectGen.ProjectName)
+                   ProjectGen.BySec = 3
                    Main().NewProjectToolStripMenuItem.PerformClick()
                    PickFile(Path.Combine(survey, "Survey.gpx"))
                    Main().OpenToolStripButton.PerformClick()
                    Assert.Equal("Survey", ProjectGen.ProjectName)
+                   Assert.Equal(3, CInt(ProjectGen.BySec))
                    Assert.True(File.Exists(ProjectGen.File_Path.Replace("\", "/")))
 
                    Main().ToolStripButton9.PerformClick()

@@ -29,8 +29,8 @@ Public Class RadarCameraTests
                        PickFile(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "line1.dzt"))
                        Main().AddDztFileToolStripMenuItem.PerformClick()
                        Dim files As String = Path.Combine(ProjectGen.ProjectFolder.Replace("\", "/"), "DataFiles")
-                       ' 64 samples of 4 bytes for each trace the import writes
-                       Assert.Equal(599 * 64 * 4, New FileInfo(Path.Combine(files, "line1.sp")).Length)
+                       ' 64 samples of 4 bytes for each of the 600 traces
+                       Assert.Equal(600 * 64 * 4, New FileInfo(Path.Combine(files, "line1.sp")).Length)
                        Assert.Equal({"150", "400"}, File.ReadAllLines(Path.Combine(files, "line1.csv")))
                        Dim info() As String = File.ReadAllLines(Path.Combine(files, "line1.txt"))
                        Assert.Equal({"line1.dzt", "15 June 2021, 14:7:36", "64", "16", "32", "20", "50", "600", "2"}, info.Take(9))
@@ -44,7 +44,7 @@ Public Class RadarCameraTests
 
                        Main().DataGridToolStripMenuItem.PerformClick()
                        Dim grid = SerialPortVB.My.MyProject.Forms.frmMain.GPSDataGrid
-                       ' point 2 shows marker 2, trace 400, in the last 500 traces of the file (100 to 599)
+                       ' point 2 shows marker 2, trace 400, in the last 500 traces of the file (101 to 600)
                        grid.Rows(1).Selected = True
                        Mouse(grid, "MouseUp", 5, 5)
                        SerialPortVB.My.MyProject.Forms.frmMain.ShowMarkerToolStripMenuItem.PerformClick()
@@ -53,7 +53,10 @@ Public Class RadarCameraTests
                        Assert.Equal(400, CInt(SerialPortVB.general.SelectedMarker))
                        Assert.Equal(New Size(500, 64), bscan.picBscan.Image.Size)
                        Assert.Equal("Markers: 2", bscan.tsMarkers.Text)
-                       Assert.Equal(100L, bscan.GetType().GetField("FirstScan", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(bscan))
+                       Assert.Equal(101L, Field(bscan, "FirstScan"))
+                       ' each trace from its first sample, the zeroed marker word: the middle of the palette
+                       Dim pixels() As Byte = CType(Field(bscan, "ToBmpArray"), Byte())
+                       Assert.All(Enumerable.Range(0, 500), Sub(t) Assert.Equal(127, pixels(t * 64)))
 
                        ' the project opened again finds its radar file and markers through the .gpx
                        Dim gpx As String = ProjectGen.ProjectFolder.Replace("\", "/") & "/Project1.gpx"
@@ -66,9 +69,39 @@ Public Class RadarCameraTests
                        Assert.EndsWith("line1.sp", SerialPortVB.general.SelectedDZT_file)
                        Assert.Equal(2, CInt(SerialPortVB.general.Amount_Markers))
                        Assert.Equal({150L, 400L}, SerialPortVB.general.SpMarkers.Take(2))
+
+                       ' a file shorter than the window: line1's header, 300 traces of 32 8-bit samples
+                       ' whose second sample, the marker word, marks traces 150 and 250
+                       Dim dzt(1024 + 300 * 32 - 1) As Byte
+                       Array.Copy(File.ReadAllBytes(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "line1.dzt")), dzt, 1024)
+                       dzt(4) = 32 : dzt(6) = 8
+                       For i As Integer = 1024 To dzt.Length - 1
+                           Dim trace As Integer = (i - 1024) \ 32, sample As Integer = (i - 1024) Mod 32
+                           dzt(i) = CByte(If(sample = 1, If(trace = 150 OrElse trace = 250, 200, 100), 128 + 60 * Math.Sin(sample)))
+                       Next
+                       Dim line2 As String = Path.Combine(Path.GetTempPath(), "spvb-dzt-" & Guid.NewGuid().ToString("N"), "line2.dzt")
+                       Directory.CreateDirectory(Path.GetDirectoryName(line2))
+                       File.WriteAllBytes(line2, dzt)
+                       PickFile(line2)
+                       Answer = Function(d) If(d.Contains("already has data file"), "OK", "")
+                       Main().AddDztFileToolStripMenuItem.PerformClick()
+                       grid = SerialPortVB.My.MyProject.Forms.frmMain.GPSDataGrid
+                       grid.Rows(0).Selected = True
+                       Mouse(grid, "MouseDown", 5, 5)
+                       Mouse(grid, "MouseUp", 5, 5)
+                       SerialPortVB.My.MyProject.Forms.frmMain.ShowMarkerToolStripMenuItem.PerformClick()
+                       bscan = SerialPortVB.My.MyProject.Forms.dlgDZT
+                       Assert.True(bscan.Visible)
+                       Assert.Equal(New Size(300, 32), bscan.picBscan.Image.Size)
+                       Assert.Equal("Markers: 2", bscan.tsMarkers.Text)
+                       Assert.Equal(1L, Field(bscan, "FirstScan"))
                    End Sub)
         End Using
     End Sub
+
+    Private Shared Function Field(ByVal form As Form, ByVal name As String) As Object
+        Return form.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form)
+    End Function
 
     <Fact>
     Public Sub ObjectLibraryShowsInThePaletteAndADigitKeyOnTheMapPlacesAnObject()
@@ -166,6 +199,17 @@ Public Class RadarCameraTests
                        Pump(1300)
                        Main().RUN.PerformClick()
                        Assert.True(File.Exists(folder2 & "/Database/gps.bmp"))
+
+                       ' and saved under a new name, in its new folder, with each point's photo
+                       Dim moved As String = Path.Combine(Path.GetDirectoryName(folder2), "Moved")
+                       PickFile(moved)
+                       Main().SaveProjectAsToolStripMenuItem.PerformClick()
+                       Dim stored As Integer = Rows(ProjectGen.File_Path, "SELECT ID FROM GPRInf").Count
+                       Main().RUN.PerformClick()
+                       Pump(1300)
+                       Main().RUN.PerformClick()
+                       Assert.True(File.Exists(moved & "/Database/gps.bmp"))
+                       Assert.True(Rows(ProjectGen.File_Path, "SELECT ID FROM GPRInf").Count > stored)
                    End Sub)
         End Using
     End Sub

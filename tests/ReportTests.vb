@@ -32,6 +32,19 @@ Public Class ReportTests
                End Function
     End Function
 
+    ''' <summary>
+    ''' Answers the dialog that asks for a point report's name.
+    ''' </summary>
+    Public Shared Function ReportName(ByVal name As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim ask = TryCast(f, SerialPortVB.dlgNewProject)
+                   If ask Is Nothing Then Return False
+                   ask.txtName.Text = name
+                   ask.OK_Button.PerformClick()
+                   Return True
+               End Function
+    End Function
+
     <Fact>
     Public Sub CsvReportHoldsEachColumnUnderItsHeadingAndKeepsTheNextPointId()
         OpenMain()
@@ -88,8 +101,9 @@ Public Class ReportTests
                        Assert.Contains(">36 km/h<", html)
                    End Sub)
         End Using
-        Assert.Contains("iexplore.exe file:", Viewed())
-        Assert.Contains("HTMFile.htm", Viewed())
+        ' the browser is handed the path of the file that was written
+        Dim browser As String = Viewed().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Last(Function(l) l.StartsWith("iexplore.exe file:"))
+        Assert.Equal(Path.Combine(data, "MyHTML", "HTMFile.htm"), browser.Substring("iexplore.exe file:".Length).Replace("\", "/"))
     End Sub
 
     <Fact>
@@ -101,13 +115,7 @@ Public Class ReportTests
                        Dim grid = SerialPortVB.My.MyProject.Forms.frmMain.GPSDataGrid
                        grid.Rows(0).Selected = True
                        Mouse(grid, "MouseUp", 5, 5)
-                       Respond = Function(f)
-                                     Dim ask = TryCast(f, SerialPortVB.dlgNewProject)
-                                     If ask Is Nothing Then Return False
-                                     ask.txtName.Text = "Gate"
-                                     ask.OK_Button.PerformClick()
-                                     Return True
-                                 End Function
+                       Respond = ReportName("Gate")
                        SerialPortVB.My.MyProject.Forms.frmMain.CreateReportToolStripMenuItem.PerformClick()
                        Dim report As String = Path.Combine(ProjectGen.ProjectFolder.Replace("\", "/"), "Reports", "Gate")
                        Dim stored = Rows(ProjectGen.File_Path, "SELECT XL, YL, Vel FROM GPRInf WHERE ID = 1").Single()
