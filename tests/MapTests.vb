@@ -212,12 +212,12 @@ Public Class MapTests
                        Main().Add_Object.PerformClick()
                        ShowMapInProject()
                        Dim map = SerialPortVB.My.MyProject.Forms.Carta
-                       ' only the keys store points, 20 pixels apart: pictures 1, 2 and 3 (red, green, blue)
+                       ' only the keys store points, 15 pixels apart: pictures 1, 2 and 3 (red, green, blue)
                        ProjectGen.BySec = 60
                        Main().RUN.PerformClick()
                        For Each key In {Keys.D0, Keys.D1, Keys.D2}
                            map.GetType().GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(map, {New KeyEventArgs(key)})
-                           Pump(2000)
+                           Pump(1500)
                        Next
                        Main().RUN.PerformClick()
                        Dim points = Rows(ProjectGen.File_Path, "SELECT XL, YL FROM GPRInf ORDER BY ID")
