@@ -17,6 +17,19 @@ Public Class DatabaseTests
         Mouse(Grid(), "MouseUp", 5, 5)
     End Sub
 
+    ''' <summary>
+    ''' Answers the notes dialog of a point with the text.
+    ''' </summary>
+    Public Shared Function Notes(ByVal text As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim dialog = TryCast(f, SerialPortVB.Ps_dialog)
+                   If dialog Is Nothing Then Return False
+                   dialog.txtNotes.Text = text
+                   dialog.OK_Button.PerformClick()
+                   Return True
+               End Function
+    End Function
+
     <Fact>
     Public Sub GridListsTheStoredPointsUnderTheirHeadings()
         OpenMain()
@@ -45,13 +58,7 @@ Public Class DatabaseTests
                        Main().DB_on.PerformClick()
                        Pick(1)
                        Dim id As Long = CLng(Grid().Rows(1).Cells("Nr").Value)
-                       Respond = Function(f)
-                                     Dim notes = TryCast(f, SerialPortVB.Ps_dialog)
-                                     If notes Is Nothing Then Return False
-                                     notes.txtNotes.Text = "Tree stump"
-                                     notes.OK_Button.PerformClick()
-                                     Return True
-                                 End Function
+                       Respond = Notes("Tree stump")
                        SerialPortVB.My.MyProject.Forms.frmMain.AddNotesToolStripMenuItem.PerformClick()
                        Assert.Equal("Tree stump", CStr(Rows(ProjectGen.File_Path, "SELECT PS FROM GPRInf WHERE ID = " & id)(0)(0)))
                        Dim shown As String = Nothing

@@ -175,13 +175,7 @@ Public Class MapTests
                        Assert.Equal("Velocity :36 km/h", map.lblLL.Text)
                        map.LatitudeLongitudeToolStripMenuItem.PerformClick()
                        Assert.StartsWith("Latitude :" & Format(CDbl(newest(3)), "##.#####"), map.lblLL.Text)
-                       Respond = Function(f)
-                                     Dim notes = TryCast(f, SerialPortVB.Ps_dialog)
-                                     If notes Is Nothing Then Return False
-                                     notes.txtNotes.Text = "Gate"
-                                     notes.OK_Button.PerformClick()
-                                     Return True
-                                 End Function
+                       Respond = DatabaseTests.Notes("Gate")
                        map.ShowNotesToolStripMenuItem.PerformClick()
                        Assert.Equal("Gate", CStr(Rows(ProjectGen.File_Path, "SELECT PS FROM GPRInf WHERE ID = " & CStr(newest(0)))(0)(0)))
                        map.PhotoToolStripMenuItem.PerformClick()
