@@ -337,7 +337,9 @@ Public Sub ReadData_DZT()
     FileOpen(10, Path_csv, OpenMode.Append)
     Dim ValFin As Single
     Dim PresMarR, PresMarN As Single
-    For I = 0 To Sp_Amount - 1
+    ' A 16-bit trace is read from its second sample into the next trace's first, so the last
+    ' trace is left out and the .sp holds Sp_Amount - 1 traces.
+    For I = 0 To Sp_Amount - 2
 
         Application.DoEvents()
         ' DoEvents lets the dialog set StopLoad. Leaving the loop early still runs the marker

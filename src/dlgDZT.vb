@@ -37,8 +37,9 @@ Public Class dlgDZT
 
         DZT_loaded = True
         Me.Text = GSII.OrigFileName.Replace(".dzt", "") & "  " & SpMarkers.Length
-        ' Rounds down to a multiple of 4, so 1023 traces give 1020.
-        If ScansBscan > GSII.Sp_Amount Then ScansBscan = Fix(GSII.Sp_Amount / 4) * 4
+        ' The .sp holds Sp_Amount - 1 traces; the window is rounded down to a multiple of 4, so
+        ' 1023 traces give 1020.
+        If ScansBscan > GSII.Sp_Amount - 1 Then ScansBscan = Fix((GSII.Sp_Amount - 1) / 4) * 4
         ReDim SpArray(GSII.Sp_Samples)
 
         RedrawMarkers()

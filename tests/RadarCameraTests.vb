@@ -29,8 +29,8 @@ Public Class RadarCameraTests
                        PickFile(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "line1.dzt"))
                        Main().AddDztFileToolStripMenuItem.PerformClick()
                        Dim files As String = Path.Combine(ProjectGen.ProjectFolder.Replace("\", "/"), "DataFiles")
-                       ' 64 samples of 4 bytes for each of the 600 traces
-                       Assert.Equal(600 * 64 * 4, New FileInfo(Path.Combine(files, "line1.sp")).Length)
+                       ' 64 samples of 4 bytes for each of the 600 traces but the last
+                       Assert.Equal(599 * 64 * 4, New FileInfo(Path.Combine(files, "line1.sp")).Length)
                        Assert.Equal({"150", "400"}, File.ReadAllLines(Path.Combine(files, "line1.csv")))
                        Dim info() As String = File.ReadAllLines(Path.Combine(files, "line1.txt"))
                        Assert.Equal({"line1.dzt", "15 June 2021, 14:7:36", "64", "16", "32", "20", "50", "600", "2"}, info.Take(9))
@@ -44,7 +44,7 @@ Public Class RadarCameraTests
 
                        Main().DataGridToolStripMenuItem.PerformClick()
                        Dim grid = SerialPortVB.My.MyProject.Forms.frmMain.GPSDataGrid
-                       ' point 2 shows marker 2, trace 400, in the last 500 traces of the file (101 to 600)
+                       ' point 2 shows marker 2, trace 400, in the last 500 traces of the .sp (100 to 599)
                        grid.Rows(1).Selected = True
                        Mouse(grid, "MouseUp", 5, 5)
                        SerialPortVB.My.MyProject.Forms.frmMain.ShowMarkerToolStripMenuItem.PerformClick()
@@ -53,7 +53,7 @@ Public Class RadarCameraTests
                        Assert.Equal(400, CInt(SerialPortVB.general.SelectedMarker))
                        Assert.Equal(New Size(500, 64), bscan.picBscan.Image.Size)
                        Assert.Equal("Markers: 2", bscan.tsMarkers.Text)
-                       Assert.Equal(101L, Field(bscan, "FirstScan"))
+                       Assert.Equal(100L, Field(bscan, "FirstScan"))
                        ' each trace from its first sample, the zeroed marker word: the middle of the palette
                        Dim pixels() As Byte = CType(Field(bscan, "ToBmpArray"), Byte())
                        Assert.All(Enumerable.Range(0, 500), Sub(t) Assert.Equal(127, pixels(t * 64)))
@@ -92,9 +92,10 @@ Public Class RadarCameraTests
                        SerialPortVB.My.MyProject.Forms.frmMain.ShowMarkerToolStripMenuItem.PerformClick()
                        bscan = SerialPortVB.My.MyProject.Forms.dlgDZT
                        Assert.True(bscan.Visible)
-                       Assert.Equal(New Size(300, 32), bscan.picBscan.Image.Size)
+                       ' its 299 traces give a window of 296, centred on trace 150
+                       Assert.Equal(New Size(296, 32), bscan.picBscan.Image.Size)
                        Assert.Equal("Markers: 2", bscan.tsMarkers.Text)
-                       Assert.Equal(1L, Field(bscan, "FirstScan"))
+                       Assert.Equal(2L, Field(bscan, "FirstScan"))
                    End Sub)
         End Using
     End Sub
