@@ -1469,7 +1469,7 @@ aaa: SolidC.Dispose()
                     connectionString = ("Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & ProjectGen.File_Path)
                     ' The point is looked up again by its coordinates, so points sharing XL and YL
                     ' resolve to the first row returned.
-                    VID = "SELECT ID,Longitude FROM GPRInf WHERE XL =" & NortArray(i) & " AND YL =" & EastArray(i)
+                    VID = "SELECT ID,Longitude FROM GPRInf WHERE XL = ? AND YL = ?"
                     Dim objCon As OleDbConnection
                     objCon = New System.Data.OleDb.OleDbConnection
                     objCon.ConnectionString = connectionString
@@ -1478,10 +1478,15 @@ aaa: SolidC.Dispose()
                     Dim objCmd_1 As OleDbCommand
                     objDA_1 = New OleDbDataAdapter(VID, objCon)
                     objCmd_1 = New OleDbCommand(VID, objCon)
+                    ' The coordinates go as values, whatever their precision or the decimal sign.
+                    objCmd_1.Parameters.AddWithValue("@XL", NortArray(i))
+                    objCmd_1.Parameters.AddWithValue("@YL", EastArray(i))
                     Dim objDR_1 As OleDbDataReader = objCmd_1.ExecuteReader(CommandBehavior.SequentialAccess)
-                    objDR_1.Read()
-                    SelectedIndex = CInt(objDR_1("ID"))
-                    SelectedIndex_Map = i
+                    ' A point with no stored row selects nothing.
+                    If objDR_1.Read() Then
+                        SelectedIndex = CInt(objDR_1("ID"))
+                        SelectedIndex_Map = i
+                    End If
 
 
                     objCon.Close()
@@ -1658,7 +1663,8 @@ aaa: SolidC.Dispose()
                     End If
                 Next
             End If
-            MsgBox("No objects available")
+            ' EditObject is cleared only by a delete.
+            If EditObject Then MsgBox("No objects available")
 
         Else
             MsgBox("No objects available")

@@ -13,7 +13,9 @@ Public Class CompressJPEG
     Private UseHeight As Integer
 
     Public Sub Load(ByVal filePath As String)
-        ' Image.FromFile keeps filePath open while SourceImage is in use.
+        ' Image.FromFile keeps filePath open while SourceImage is in use; an image loaded before
+        ' is released first.
+        If SourceImage IsNot Nothing Then SourceImage.Dispose()
         SourceImage = Bitmap.FromFile(filePath.Replace("\", "/"))
     End Sub
     Public Sub Save(ByVal outputFile As String)
@@ -69,9 +71,11 @@ Public Class CompressJPEG
         vImageEncoder.Param(0) = New System.Drawing.Imaging.EncoderParameter(System.Drawing.Imaging.Encoder.Quality, CInt(UseQualityPercent))
 
         objBitmap.Save(outputFile, vImageCodec, vImageEncoder)
+        objBitmap.Dispose()
 
-        ' Save drops the source reference, so each Save needs a fresh Load; a second Save alone
+        ' Save releases the source image, so each Save needs a fresh Load; a second Save alone
         ' returns without writing.
+        SourceImage.Dispose()
         SourceImage = Nothing
 
     End Sub
@@ -112,7 +116,7 @@ Public Class CompressJPEG
             ' SizePercent is unset.
             If UseWidth > 0 Then
                 Return UseWidth
-            ElseIf SourceImage.Width > 0 Then
+            ElseIf SourceImage IsNot Nothing AndAlso SourceImage.Width > 0 Then
                 Return CInt(SourceImage.Width * UseSizePercent / 100)
             End If
         End Get

@@ -55,10 +55,9 @@ Public Class CreateCSV_File
         Dim Mem1 As Long
 
 
-        ' Text is converted implicitly to Long, so an empty or non-numeric From or To box throws
-        ' an InvalidCastException before the database is touched.
-        Index1 = TextBox1.Text
-        Index2 = TextBox2.Text
+        ' Val reads an empty or non-numeric From or To box as 0.
+        Index1 = Val(TextBox1.Text)
+        Index2 = Val(TextBox2.Text)
         ' A From value below 1 is raised to 1 and written back, so the dialog shows the bound that
         ' was actually used.
         If Index1 <= 0 Then Index1 = 1 : TextBox1.Text = 1
@@ -204,7 +203,8 @@ Public Class CreateCSV_File
         Conn.Dispose()
         Dim K As Integer
 
-        For K = 0 To UBound(DistPr)
+        ' Coun rows were read; with none, the reset arrays hold no record.
+        For K = 0 To Coun - 1
 
             RecIndex = IDpr(K)
             GPSLatitude = LatPr(K)
@@ -233,6 +233,8 @@ Public Class CreateCSV_File
             If Heading.Checked = True Then LineContent = LineContent & "," & GPSHeading.ToString
             If Distance.Checked = True Then LineContent = LineContent & "," & Dist_Str.ToString
             If Speed.Checked = True Then LineContent = LineContent & "," & GPSSpeed.ToString
+            ' Without the ID the line starts with the next column's comma, which is dropped.
+            If ID.Checked = False Then LineContent = Mid(LineContent, 2)
 
 
 
@@ -400,7 +402,7 @@ Public Class CreateCSV_File
 
         Dim K As Integer
 
-        For K = 1 To UBound(DistPr)
+        For K = 0 To Coun - 1
 
             RecIndex = IDpr(K)
             GPSLatitude = LatPr(K)
@@ -426,6 +428,8 @@ Public Class CreateCSV_File
             If Heading.Checked = True Then LineContent = LineContent & "," & GPSHeading.ToString
             If Distance.Checked = True Then LineContent = LineContent & "," & Dist_Str.ToString
             If Speed.Checked = True Then LineContent = LineContent & "," & GPSSpeed.ToString
+            ' Without the ID the line starts with the next column's comma, which is dropped.
+            If ID.Checked = False Then LineContent = Mid(LineContent, 2)
 
             LinePas = LinePas & LineContent & vbCrLf
         Next

@@ -50,10 +50,9 @@ Public Class CreateTextFile
     End Sub
 
     Private Sub OnlySelected()
-        ' Empty or non-numeric text makes CLng throw before the database is opened or any file is
-        ' written.
-        Index1 = CLng(TextBox1.Text)
-        Index2 = CLng(TextBox2.Text)
+        ' Val reads empty or non-numeric text as 0.
+        Index1 = Val(TextBox1.Text)
+        Index2 = Val(TextBox2.Text)
         ' The textbox is updated so the user sees the range actually used.
         If Index1 <= 0 Then Index1 = 1 : TextBox1.Text = 1
         If DB_Index > 0 Then
@@ -286,7 +285,8 @@ Public Class CreateTextFile
         FL1.WriteLine(Ovars)
 
 
-        For l = 0 To UBound(DistPr)
+        ' RowNr rows were read; with none, the reset arrays hold no record.
+        For l = 0 To RowNr - 1
             RecIndex = CInt(IDpr(l))
             'Create the Lat and Long strings and assign them the values in your file.
             GPSLatitude = Format(LatPr(l), "##.00000")
@@ -598,7 +598,7 @@ Public Class CreateTextFile
         If DB.State = System.Data.ConnectionState.Open Then DB.Close()
         DB.Dispose()
 
-        For l = 1 To UBound(DistPr)
+        For l = 0 To RowNr - 1
             RecIndex = CInt(IDpr(l))
             'Create the Lat and Long strings and assign them the values in your file.
             GPSLatitude = Format(LatPr(l), "##.00000")

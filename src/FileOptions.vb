@@ -292,10 +292,10 @@ Public Class FileOptions
         If UseRadar = 0 Then chRadar.Checked = False
         If UseRadar = 1 Then chRadar.Checked = True
 
-        cmbTriger.Text = TrigerValue
         ' A stored value of 0 or less is replaced by a default: trigger 200, meter, dd mm ss,
         ' km/h.
         If TrigerValue <= 0 Then TrigerValue = 200
+        cmbTriger.Text = TrigerValue
         If LengthSyst <= 0 Then LengthSyst = 1
         If LLShow <= 0 Then LLShow = 2
         If VelSyst <= 0 Then VelSyst = 1
@@ -733,14 +733,14 @@ Public Class FileOptions
     ''' gives 8 digits, e.g. FF336699, and Substring(2, 6) keeps "336699".
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Dim T As String
         If ColorSelected2.ShowDialog = Windows.Forms.DialogResult.OK Then
             useRed_T = ColorSelected2.Color.R
             useGreen_T = ColorSelected2.Color.G
             useBlue_T = ColorSelected2.Color.B
+            T = Hex(ColorSelected2.Color.ToArgb)
+            TitelColor = (T.Substring(2, 6))
         End If
-        Dim T As String
-        T = Hex(ColorSelected2.Color.ToArgb)
-        TitelColor = (T.Substring(2, 6))
         ColorT = System.Drawing.Color.FromArgb(useRed_T, useGreen_T, useBlue_T)
         picTC.BackColor = System.Drawing.Color.FromArgb(useRed_T, useGreen_T, useBlue_T)
         picTC.Refresh()
@@ -750,14 +750,14 @@ Public Class FileOptions
     ''' Same steps as the title colour, stored in the _Text fields and TextColor.
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        Dim T As String
         If ColorSelected2.ShowDialog = Windows.Forms.DialogResult.OK Then
             useRed_Text = ColorSelected2.Color.R
             useGreen_Text = ColorSelected2.Color.G
             useBlue_Text = ColorSelected2.Color.B
+            T = Hex(ColorSelected2.Color.ToArgb)
+            TextColor = (T.Substring(2, 6))
         End If
-        Dim T As String
-        T = Hex(ColorSelected2.Color.ToArgb)
-        TextColor = (T.Substring(2, 6))
         picTextC.BackColor = System.Drawing.Color.FromArgb(useRed_Text, useGreen_Text, useBlue_Text)
 
     End Sub

@@ -85,9 +85,9 @@ Public Class Form1
         NC = NN - NorthMin_mert
         NNC = NorthMax_mert - NorthMin_mert
 
-        ' North grows upward, so Y counts down from the max. With range 1000 and height 500, Sb is
-        ' 2, and north 750 gives (1000 - 750) / 2 = 125.
-        Sb = NNC / Me.Height
+        ' North grows upward, so Y counts down from the max. With range 1000 and picture height
+        ' 500, Sb is 2, and north 750 gives (1000 - 750) / 2 = 125.
+        Sb = NNC / KartH
         Dim SS As Long
         SS = NNC - NC
         ShowY = SS / Sb

@@ -92,8 +92,12 @@ Public Class Form3
     Private Sub ReadMapInfo()
 
         ' The file is opened in binary mode, where FileGet positions count from 1. Handle 1 stays
-        ' open until the end of this method, so no other code may use file number 1 while it runs.
+        ' open until the end of this method, so no other code may use file number 1 while it runs;
+        ' it is closed however the method ends.
         FileOpen(1, MapToRead, OpenMode.Binary)
+        Try
+        ' A key the header lacks leaves its field empty, not the previous map's value.
+        NMax = 0 : NMin = 0 : EMax = 0 : EMin = 0 : PH = 0 : PW = 0 : MapResolution = 0
         Dim b As Byte
 
         Dim wLong As Long, hLong As Long
@@ -135,7 +139,7 @@ Public Class Form3
         ' Each later search stops at a, which holds the value position of the last match that set
         ' it. A key is found only if it lies at or after that position, so the text entries are
         ' expected in file order NorMax, NorMin, EastMi, then the rest. A key that is not found
-        ' leaves its field with the value from the previous map.
+        ' leaves its field empty.
         While startcheck >= a
             chunkname = ""
             FileGet(1, tempchunk, startcheck)
@@ -201,7 +205,7 @@ Public Class Form3
             Next
             If chunkname = "EastMa" Then
                 wLong = startcheck + 8
-                a = hLong
+                a = wLong
                 Dim Index As Integer
                 Index = CInt(wLong)
                 Dim EOMA As String = ""
@@ -227,7 +231,7 @@ Public Class Form3
             Next
             If chunkname = "tEXtPH" Then
                 wLong = startcheck + 7
-                a = hLong
+                a = wLong
                 Dim Index As Integer
                 Index = CInt(wLong)
                 Dim WO As String = ""
@@ -254,7 +258,7 @@ Public Class Form3
             Next
             If chunkname = "tEXtPW" Then
                 wLong = startcheck + 7
-                a = hLong
+                a = wLong
                 Dim Index As Integer
                 Index = CInt(wLong)
                 Dim HO As String = ""
@@ -281,7 +285,7 @@ Public Class Form3
             Next
             If chunkname = "tEXtRe" Then
                 wLong = startcheck + 7
-                a = hLong
+                a = wLong
                 Dim Index As Integer
                 Index = CInt(wLong)
                 Dim RO As String = ""
@@ -297,7 +301,9 @@ Public Class Form3
             End If
             startcheck = startcheck - 1
         End While
-        FileClose(1)
+        Finally
+            FileClose(1)
+        End Try
     End Sub
 
     Private Sub SaveToDB()

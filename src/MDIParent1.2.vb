@@ -80,7 +80,7 @@ Partial Public Class MDIParent1
         ' The new project starts from its first database and record with zero distance, and the
         ' next resize is treated as the first one.
         ProjectGen.FirstResice = True
-        ProjectGen.DB_Index = 0
+        ProjectGen.DB_Index = 1
         ProjectGen.RecIndex = 0
         ProjectGen.Distans = 0
         ' Closing only when TreeLoad is set avoids touching My.Forms.frmTree, which would create a

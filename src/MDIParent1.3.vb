@@ -68,7 +68,7 @@ ErrHand:
 
         FoundFile = False
         NRename = 0
-        DB_Index = 0
+        DB_Index = 1
         ' ProjectFolder must already be set by CreateDir. The loop takes the first free DBn.mdb
         ' number, so if DB1.mdb and DB2.mdb exist, this gives DB3.mdb, FileSName "DB3" and DBName
         ' "\Database\DB3.mdb".
@@ -273,7 +273,8 @@ ErrHand:
     End Sub
 
     Private Sub MDIParent1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        objParser.Dispose()
+        ' The parser is made in StartAplicationX, which may have failed before it.
+        If objParser IsNot Nothing Then objParser.Dispose()
     End Sub
 
     Private Sub MDIParent1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
@@ -292,14 +293,14 @@ ErrHand:
     End Sub
 
     Private Sub LoadCartaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ' This shows the shared Carta form instance. The new Form created just above is replaced
-        ' and never shown.
+        ' This shows the shared Carta form instance as a child of this window. The new Form
+        ' created just above is replaced and never shown.
         Dim CartaFormNewMDIChild As System.Windows.Forms.Form
         CartaFormNewMDIChild = New System.Windows.Forms.Form
         CartaFormNewMDIChild = Carta
 
         With CartaFormNewMDIChild
-            .MdiParent = MdiParent
+            .MdiParent = Me
             .Show()
         End With
     End Sub

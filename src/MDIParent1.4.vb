@@ -605,9 +605,8 @@ SerialPortError:
 
             STR = My.Computer.FileSystem.GetName(SourceFile)
 
-            ' Replace removes every ".gpx" and is case-sensitive. "Site.gpx" gives "Site", but
-            ' "Site.GPX" keeps its extension.
-            ProjectName = STR.Replace(SearchStr, "")
+            ' Replace removes every ".gpx" whatever its case: "Site.gpx" and "Site.GPX" give "Site".
+            ProjectName = Replace(STR, SearchStr, "", , , CompareMethod.Text)
             AddDrives()
 
 

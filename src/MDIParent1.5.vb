@@ -166,6 +166,8 @@ Partial Public Class MDIParent1
         SaveFileDialog1.Filter = "GeoPointerX Files (*.gpx)|*.gpx"
         ' The name chosen is the new project folder, so no ".gpx" is added to it.
         SaveFileDialog1.AddExtension = False
+        ' Cleared so that Cancel leaves no name from an earlier Save As.
+        SaveFileDialog1.FileName = ""
         SaveFileDialog1.ShowDialog()
 
         If SaveFileDialog1.FileName <> "" Then
@@ -382,6 +384,7 @@ FelKod:
 
                     Else
                         ' A map size of -1 means it is unknown, so a 400 × 300 window is used.
+                        hei_ratio = 400 / 300
                         carta.Height = 300
                         carta.Width = 400
                     End If

@@ -184,11 +184,14 @@ ErrorHandler:
             ' PictNom advances only when the insert succeeded.
             PictNom += 1
         Catch ex As Exception
+            ' The point was not stored: the user is told, and DB_Index stays for the next one.
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "GeoPointerX ®")
+            Exit Sub
         Finally
+            con.Close()
             con = Nothing
         End Try
-        ' DB_Index advances whether or not the insert succeeded, because the Catch above swallows
-        ' every error.
+        ' DB_Index advances only when the insert succeeded.
         DB_Index += 1
     End Sub
 
@@ -247,7 +250,10 @@ ErrorHandler:
             cmd.ExecuteNonQuery()
             con.Close()
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "GeoPointerX ®")
+            Exit Sub
         Finally
+            con.Close()
             con = Nothing
         End Try
         DB_Index += 1
@@ -312,9 +318,9 @@ ErrorHandler:
         End If
         CreateProject()
         CreateFileINI()
-        ' DB_Index restarts at 0, so the first point in the new database gets ID 0. Distance
-        ' totals are reset with it.
-        DB_Index = 0
+        ' DB_Index restarts at 1, the first point's ID in the new database. Distance totals are
+        ' reset with it.
+        DB_Index = 1
         RecIndex = 0
         AktivDB_isFirst = False
         ' The new database (File_Path, set by CreateProject) becomes the active one.
@@ -454,8 +460,7 @@ ErrorHandler:
     End Sub
 
     ''' <summary>
-    ''' Counts the rows in ObjInf; that count becomes ObjEnd, which ReadObj_Image then treats as the
-    ''' highest ID.
+    ''' Finds the highest ID in ObjInf; it becomes ObjEnd, the last ID ReadObj_Image fetches.
     ''' </summary>
     Private Sub LoadObjPictures()
         ObjectsInLib = 0
@@ -472,7 +477,7 @@ ErrorHandler:
         reader = cmd.ExecuteReader(CommandBehavior.SequentialAccess)
         While reader.Read()
             ObjID = CShort(reader("ID"))
-            ObjectsInLib = ObjectsInLib + 1
+            If ObjID > ObjectsInLib Then ObjectsInLib = ObjID
         End While
         If con.State = ConnectionState.Open Then
             con.Close()
@@ -515,8 +520,7 @@ ErrorHandler:
         Dim reader As OleDbDataReader
         Dim strSQL As String
         Dim img As Image
-        ' IDs 1 to ObjEnd are fetched one by one, so the library must number its ObjInf rows
-        ' contiguously from 1. l is a Short, which caps this at 32767 objects.
+        ' IDs 1 to ObjEnd are fetched one by one. l is a Short, which caps this at 32767 objects.
         For l = ObjStart To ObjEnd
             ' Lets the progress bar repaint during a long import.
             Application.DoEvents()
@@ -525,16 +529,16 @@ ErrorHandler:
             cmd = New OleDbCommand(strSQL, con)
             cmd.Parameters.AddWithValue("@ID", l)
             reader = cmd.ExecuteReader(CommandBehavior.SingleRow)
-            reader.Read()
+            ' An ID missing from the library (a deleted row) keeps its slot with an empty image.
+            If Not reader.Read() Then reader.Close() : imgO.Images.Add(New Bitmap(1, 1)) : Continue For
             ' FileMode.Truncate needs workFile to exist already; the file is emptied and refilled
             ' for each object.
             fs = New FileStream(workFile, FileMode.Truncate)
             bw = New BinaryWriter(fs)
             ' A blob longer than bufferSize is cut off at 30,000,000 bytes.
             retval = reader.GetBytes(0, 0, outbyte, 0, bufferSize)
-            ' The whole 30,000,000-byte buffer is written, not just retval bytes, so workFile is
-            ' always that size and the image data sits at its start.
-            bw.Write(outbyte)
+            ' Only the retval bytes read are the image.
+            bw.Write(outbyte, 0, CInt(retval))
             bw.Flush()
             bw.Close()
             reader.Close()

@@ -30,7 +30,7 @@ Partial Public Class MDIParent1
             SFile = MySaveDialog.FileName
             ' SaveImagePath holds the chosen name when Carta's save routine runs.
             SaveImagePath = SFile
-            format = Path.GetExtension(SFile)
+            format = Path.GetExtension(SFile).ToLower()
 
             If format = ".bmp" Then
                 Carta.SaveAS_bmp()
@@ -166,9 +166,8 @@ Partial Public Class MDIParent1
 
         Dim ID As Long
         ID = MyReader.GetBytes(0, 0, FotoBuff, 0, chunkSize)
-        ' The whole buffer is written, not only the ID bytes read, so workFile is always
-        ' 30,000,001 bytes with zero padding after the image data.
-        MyBinaryWriter.Write(FotoBuff)
+        ' Only the ID bytes read are the photo.
+        MyBinaryWriter.Write(FotoBuff, 0, CInt(ID))
         MyBinaryWriter.Flush()
         MyBinaryWriter.Close()
         MyReader.Close()
@@ -198,6 +197,8 @@ Partial Public Class MDIParent1
 
 Eror_Handler:
         Cursor = Cursors.Default
+        If MyFileStream IsNot Nothing Then MyFileStream.Close()
+        If MyReader IsNot Nothing Then MyReader.Close()
         If Control.State = ConnectionState.Open Then
             Control.Close()
             Control.Dispose()
@@ -230,7 +231,7 @@ Eror_Handler:
             Exit Sub
         End If
         SaveImagePath = SFile
-        format = Path.GetExtension(SFile)
+        format = Path.GetExtension(SFile).ToLower()
         ' The image is first written to Reports\t.bmp, copied over the chosen file, and the
         ' temporary file is deleted at the end.
         Photo_path_save = ProjectFolder & "\Reports\t.bmp"
@@ -246,7 +247,8 @@ Eror_Handler:
             File.Copy(Photo_path_save, SFile, True)
         End If
 
-        Kill(Photo_path_save)
+        ' Other extensions write nothing, so there may be no temporary file to delete.
+        If File.Exists(Photo_path_save) Then Kill(Photo_path_save)
 
         PictureBox2.Image = Nothing
 
@@ -483,9 +485,9 @@ ERR_Handler:
                     End If
 
                     origName = SelectedSPnames.Replace(".sp", ".txt")
-                    Kill(origName)
+                    If File.Exists(origName) Then Kill(origName)
                     origName = SelectedSPnames.Replace(".sp", ".csv")
-                    Kill(origName)
+                    If File.Exists(origName) Then Kill(origName)
 
                     frmTree.treeFiles.Nodes.Clear()
                     frmTree.StartNode()
@@ -561,6 +563,10 @@ ERR_Handler:
                 Try
                     System.IO.File.Copy(OpenFileName, FileReadOnlyCopy, True)
                 Catch ex As Exception
+                    ' Without the copy there is nothing to read.
+                    MsgBox(ex.Message, MsgBoxStyle.Critical, "GeoPointerX ®")
+                    Me.Cursor = Cursors.Default
+                    Exit Sub
                 End Try
                 Dim file2 As System.IO.FileInfo = My.Computer.FileSystem.GetFileInfo(FileReadOnlyCopy)
                 file2.IsReadOnly = False

@@ -57,8 +57,7 @@ Public Class ReportTabel
 
     ''' <summary>
     ''' Counts the checked data columns, not ID, into selected, which BuildHtmlTable divides by. It
-    ''' must run before the table is built, and if none of these nine boxes is checked, selected is
-    ''' 0 and the CShort in BuildHtmlTable throws.
+    ''' must run before the table is built; if none of these nine boxes is checked, selected is 0.
     ''' </summary>
     Private Sub SElected_h()
         Dim g_prop As Short = 0
@@ -107,8 +106,9 @@ Public Class ReportTabel
 
 
         ' The ID column takes a fixed 5% and the checked columns share the other 95%. For example,
-        ' 6 checked columns give 95 / 6 = 15.83, which CShort rounds to 16%.
-        Col_w = CShort(95 / selected)
+        ' 6 checked columns give 95 / 6 = 15.83, which CShort rounds to 16%. With none checked no
+        ' column needs a width.
+        If selected > 0 Then Col_w = CShort(95 / selected)
 
         Dim temp As String = "<table width=100% border=1 cellspacing=0 bordercolor=#CCCCCC>"
         temp = temp & "<tr>"
@@ -122,10 +122,10 @@ Public Class ReportTabel
             temp = temp & "<td width=" & Col_w & "%  vAlign=top align=left bgcolor=#99CCFF><strong><font size=2 face=Arial, Helvetica, sans-serif>Longitude</font></strong></td>"
         End If
         If East.Checked = True Then
-            temp = temp & "<td width=" & Col_w & "%  vAlign=top align=left bgcolor=#99CCFF><strong><font size=2 face=Arial, Helvetica, sans-serif>Northing</font></strong></td>"
+            temp = temp & "<td width=" & Col_w & "%  vAlign=top align=left bgcolor=#99CCFF><strong><font size=2 face=Arial, Helvetica, sans-serif>Easting</font></strong></td>"
         End If
         If North.Checked = True Then
-            temp = temp & "<td width=" & Col_w & "%  vAlign=top align=left bgcolor=#99CCFF><strong><font size=2 face=Arial, Helvetica, sans-serif>Easting</font></strong></td>"
+            temp = temp & "<td width=" & Col_w & "%  vAlign=top align=left bgcolor=#99CCFF><strong><font size=2 face=Arial, Helvetica, sans-serif>Northing</font></strong></td>"
         End If
         If Hasl.Checked = True Then
             temp = temp & "<td width=" & Col_w & "%  vAlign=top align=left bgcolor=#99CCFF><strong><font size=2 face=Arial, Helvetica, sans-serif>Hasl</font></strong></td>"
@@ -171,10 +171,9 @@ Public Class ReportTabel
 
         End If
         If r2.Checked = True Then
-            ' CLng throws on empty or non-numeric text, so both range boxes must hold numbers when
-            ' Selected Records is chosen.
-            Index1 = CLng(TextBox1.Text)
-            Index2 = CLng(TextBox2.Text)
+            ' Val reads empty or non-numeric text as 0.
+            Index1 = Val(TextBox1.Text)
+            Index2 = Val(TextBox2.Text)
 
             ' The lower bound is raised to 1 and written back so the dialog shows the range that
             ' was actually used.
@@ -205,18 +204,20 @@ Public Class ReportTabel
 
                 temp = temp & "<tr>"
 
-                temp = temp & "<td vAlign=top align=left><font size=2 face=Arial, Helvetica, sans-serif>" & Common.ManageNullStr(dataRow.Item("ID")) & "</font></td>"
+                If ID.Checked = True Then
+                    temp = temp & "<td vAlign=top align=left><font size=2 face=Arial, Helvetica, sans-serif>" & Common.ManageNullStr(dataRow.Item("ID")) & "</font></td>"
+                End If
                 If Lat.Checked = True Then
-                    temp += "<td vAlign=top align=left><font size=2 face=Arial, Helvetica, sans-serif>" + dataRow.Item("Latitude") + "</font></td>"
+                    temp = temp & "<td vAlign=top align=left><font size=2 face=Arial, Helvetica, sans-serif>" & Common.ManageNullStr(dataRow.Item("Latitude")) & "</font></td>"
                 End If
                 If Lon.Checked = True Then
                     temp = temp & "<td vAlign=top align=left><font size=2 face=Arial, Helvetica, sans-serif>" & Common.ManageNullStr(dataRow.Item("Longitude")) & "</font></td>"
                 End If
                 If East.Checked = True Then
-                    temp = temp & "<td vAlign=top align=left><font size=2 face=Arial, Helvetica, sans-serif>" & Common.ManageNullStr(dataRow.Item("XL")) & "</font></td>"
+                    temp = temp & "<td vAlign=top align=left><font size=2 face=Arial, Helvetica, sans-serif>" & Common.ManageNullStr(dataRow.Item("YL")) & "</font></td>"
                 End If
                 If North.Checked = True Then
-                    temp = temp & "<td vAlign=top align=left><font size=2 face=Arial, Helvetica, sans-serif>" & Common.ManageNullStr(dataRow.Item("YL")) & "</font></td>"
+                    temp = temp & "<td vAlign=top align=left><font size=2 face=Arial, Helvetica, sans-serif>" & Common.ManageNullStr(dataRow.Item("XL")) & "</font></td>"
                 End If
                 If Hasl.Checked = True Then
                     temp = temp & "<td vAlign=top align=left><font size=2 face=Arial, Helvetica, sans-serif>" & Common.ManageNullStr(dataRow.Item("Hasl")) & "</font></td>"

@@ -12,8 +12,9 @@ Public Class Start
     End Sub
 
     Private Sub Start_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        ' The port is closed here so a test still running when the dialog closes does not keep it
-        ' held.
+        ' A test still running when the dialog closes is stopped: its timers and the port.
+        Timer1.Enabled = False
+        Timer2.Enabled = False
         If SP.IsOpen Then SP.Close()
 
     End Sub

@@ -197,12 +197,14 @@ L0:
         Dim All_Temp As Single
         Dim I As Long
         ReDim BscanArray((GSII.Sp_Amount - 1) * GSII.Sp_Samples - 1)
+        ' The whole profile, not the window, is converted.
+        ReDim ToBmpArray(UBound(BscanArray))
         FileOpen(1, SelectedDZT_file, OpenMode.Binary)
 
         FileGet(1, BscanArray, 1)
         FileClose(1)
 
-        For I = 0 To UBound(BscanArray) - 1
+        For I = 0 To UBound(BscanArray)
 
             Temp_Data = BscanArray(I)
             'This value contains data for pixel
@@ -229,8 +231,8 @@ L0:
         On Error GoTo L0
 
         ' CortWidth is Int16, so more than 32767 traces overflows here and the handler skips
-        ' drawing.
-        CortWidth = GSII.Sp_Amount
+        ' drawing. The .sp holds Sp_Amount - 1 traces.
+        CortWidth = GSII.Sp_Amount - 1
 
         Dim MyBitmap2 As New Bitmap(bmpWidth, bmpHeight)
         Dim g As Graphics = Graphics.FromImage(MyBitmap2)
@@ -249,7 +251,9 @@ L0:
         'changing bitmap
         picBscan.Image = MyBitmap2
         picBscan.Refresh()
-        Marshal.DestroyStructure(p, GetType(Byte))
+        ' MyBitmap2 holds its own copy of the pixels, so the bitmap over p and p are released.
+        MyBitmap.Dispose()
+        Marshal.FreeHGlobal(p)
         p = Nothing
 L0:
     End Sub
@@ -275,6 +279,9 @@ L0:
         'changing bitmap
         picBscan.Image = MyBitmap2
         picBscan.Refresh()
+        ' MyBitmap2 holds its own copy of the pixels, so the bitmap over p and p are released.
+        MyBitmap.Dispose()
+        Marshal.FreeHGlobal(p)
         Markers()
     End Sub
 
@@ -289,18 +296,19 @@ L0:
         Dim MarkersCount As Long = 0
         Dim ZZZ As Long
         ReDim MarkersX(0)
-        ' Column Jake shows trace FirstScan + Jake. Matches are stored as Jake + 1 because the
-        ' paint loop counts columns from 1.
-        For Jake = 0 To picBscan.Width
+        ' Column Jake shows trace FirstScan + Jake. The box stretches the bmpWidth traces over its
+        ' width, so a match is stored as the box pixel of column Jake + 1, from 1 as the paint
+        ' loop counts.
+        For Jake = 0 To bmpWidth - 1
             ZZ = Jake + FirstScan
             For ZZZ = 0 To UBound(SpMarkers)
                 If ZZ = SpMarkers(ZZZ) Then
                     ReDim Preserve MarkersX(MarkersCount)
-                    MarkersX(MarkersCount) = Jake + 1
+                    MarkersX(MarkersCount) = CLng((Jake + 1) * picBscan.Width / bmpWidth)
 
                     MarkersCount = MarkersCount + 1
                 End If
-                If ZZ = SelectedMarker Then Xdr = Jake + 1
+                If ZZ = SelectedMarker Then Xdr = CLng((Jake + 1) * picBscan.Width / bmpWidth)
             Next ZZZ
 
         Next Jake

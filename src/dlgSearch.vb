@@ -116,9 +116,10 @@ Err_FindFirst:
 
         ' Find always restarts from the first ID. Find Next keeps FirstIndex.
         FirstIndex = 0
+        ' Enabled before the search, so that a search that finds nothing disables it again.
+        btnNext.Enabled = True
         FindFirst()
 
-        btnNext.Enabled = True
     End Sub
 
     Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click

@@ -362,12 +362,13 @@ Errsub:
         Dim P0(2) As Point
         P0 = New Point() {New Point(x(1), y(1)), New Point(x(2), y(2)), New Point(x(4), y(4))}
         ' The red half is the north-pointing tip and the white half the tail.
-        g.FillPolygon(New SolidBrush(Color.Red), P0)
+        g.FillPolygon(Brushes.Red, P0)
 
         Dim P1(2) As Point
         P1 = New Point() {New Point(x(2), y(2)), New Point(x(3), y(3)), New Point(x(4), y(4))}
-        g.FillPolygon(New SolidBrush(Color.White), P1)
+        g.FillPolygon(Brushes.White, P1)
         g.DrawLine(Pens.Black, x(2), y(2), x(4), y(4))
+        blackBrush.Dispose()
 
     End Sub
 
@@ -431,7 +432,7 @@ Errsub:
 
         Dim P22(3) As Point
         P22 = New Point() {New Point(xAm2(1), yAm2(1)), New Point(xAm2(2), yAm2(2)), New Point(xAm2(3), yAm2(3)), New Point(xAm2(4), yAm2(4))}
-        g.FillPolygon(New SolidBrush(Color.Green), P22)
+        g.FillPolygon(Brushes.Green, P22)
         g.DrawLine(Pens.DarkGray, xAm2(3), yAm2(3), xAm2(1), yAm2(1))
         g.DrawLine(Pens.DarkGray, xAm2(2), yAm2(2), xAm2(1), yAm2(1))
         g.DrawLine(Pens.DarkGray, xAm2(1), yAm2(1), xAm2(4), yAm2(4))
@@ -487,7 +488,7 @@ Errsub:
 
         Dim P12(3) As Point
         P12 = New Point() {New Point(xAm1(1), yAm1(1)), New Point(xAm1(2), yAm1(2)), New Point(xAm1(3), yAm1(3)), New Point(xAm1(4), yAm1(4))}
-        g.FillPolygon(New SolidBrush(Color.Green), P12)
+        g.FillPolygon(Brushes.Green, P12)
         g.DrawLine(Pens.DarkGray, xAm1(3), yAm1(3), xAm1(1), yAm1(1))
         g.DrawLine(Pens.DarkGray, xAm1(2), yAm1(2), xAm1(1), yAm1(1))
         g.DrawLine(Pens.DarkGray, xAm1(1), yAm1(1), xAm1(4), yAm1(4))
@@ -496,6 +497,7 @@ Errsub:
         g.FillEllipse(blackBrush, New Rectangle(xAm1(0) - 8, yAm1(0) - 8, 16, 16))
         g.DrawEllipse(Pens.DarkGray, xAm1(0) - 8, yAm1(0) - 8, 16, 16)
         g.DrawEllipse(Pens.DarkGray, xAm1(0) - 4, yAm1(0) - 4, 8, 8)
+        blackBrush.Dispose()
     End Sub
 
     Public Sub InvalidateControls()

@@ -294,8 +294,8 @@ Public Class frmMain
         Dim i As Int64
 
         ' The arrays are filled from index 1, and slot 0 is never set. Rows are added from index
-        ' 2, so slots 0 and 1 are not shown. With an empty table UBound is 0 and no row is added.
-        For i = 2 To UBound(DistPr)
+        ' 1. With an empty table UBound is 0 and no row is added.
+        For i = 1 To UBound(DistPr)
             RecIndex = IDpr(i)
             GPSLatitude = LatPr(i)
             GPSLong = LonPr(i)
@@ -477,7 +477,12 @@ Eror:
         Dim CMD As OleDbCommand
         CMD = New OleDbCommand(selectSQL, CN)
         Dim reader As OleDbDataReader = CMD.ExecuteReader(CommandBehavior.SequentialAccess)
-        reader.Read()
+        ' Without a selected row no record has IndexToEdit, and there is no note to edit.
+        If Not reader.Read() Then
+            reader.Close()
+            CN.Close()
+            Exit Sub
+        End If
         PS_Notes = reader("PS")
         CN.Close()
         CN.Dispose()
@@ -548,7 +553,8 @@ Eror:
         Dim writer As New IO.BinaryWriter(outStream)
         startIndex = 0
         retval = reader.GetBytes(0, 0, outByte, 0, bufferSize)
-        writer.Write(outByte)
+        ' Only the retval bytes read are the photo.
+        writer.Write(outByte, 0, CInt(retval))
         writer.Flush()
         writer.Close()
         reader.Close()
@@ -577,6 +583,8 @@ Eror:
         Exit Sub
 ' Every failure ends here with the same message, including a row with no image data.
 Eror:
+        If outStream IsNot Nothing Then outStream.Close()
+        If reader IsNot Nothing Then reader.Close()
         If sqlConn.State = ConnectionState.Open Then
             sqlConn.Close()
             sqlConn.Dispose()
@@ -608,6 +616,8 @@ Eror:
     Private Sub ShowMarkerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowMarkerToolStripMenuItem.Click
 
         SelM_Nr = IndexToEdit
+        ' No row selected yet: there is no marker to show.
+        If SelM_Nr < 1 Then Exit Sub
         If SelM_Nr > Amount_Markers Then
             MsgBox("The data file amount of markers does not match " & vbLf & vbCr & " the database amount of entries.")
             Exit Sub

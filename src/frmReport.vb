@@ -269,6 +269,8 @@ Public Class frmReport
 
 
 L0:
+        If myStream IsNot Nothing Then myStream.Close()
+        If dr IsNot Nothing Then dr.Close()
         If myConnection.State = ConnectionState.Open Then
             myConnection.Close()
             myConnection.Dispose()
@@ -420,7 +422,12 @@ L0:
 
             strFilePath = Report_path & "\images\test.png"
             lngFileFormat = System.Drawing.Imaging.ImageFormat.Png
-            PictureBox1.Image.Save(strFilePath.Replace("\", "/"), lngFileFormat)
+            ' With a map, the capture that holds the position cross is saved.
+            If MapReport <> "" Then
+                bmp.Save(strFilePath.Replace("\", "/"), lngFileFormat)
+            Else
+                PictureBox1.Image.Save(strFilePath.Replace("\", "/"), lngFileFormat)
+            End If
 
             CssChanges()
             ReportHTML()
@@ -466,7 +473,12 @@ L0:
 
             strFilePath = Report_path & "\images\test.png"
             lngFileFormat = System.Drawing.Imaging.ImageFormat.Png
-            PictureBox1.Image.Save(strFilePath.Replace("\", "/"), lngFileFormat)
+            ' With a map, the capture that holds the position cross is saved.
+            If MapReport <> "" Then
+                bmp.Save(strFilePath.Replace("\", "/"), lngFileFormat)
+            Else
+                PictureBox1.Image.Save(strFilePath.Replace("\", "/"), lngFileFormat)
+            End If
 
             CssChanges()
             ReportHTML()

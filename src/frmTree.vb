@@ -307,12 +307,13 @@ L0:
     End Sub
 
     Private Sub btnsave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsave.Click
-        ' Runs SaveToLibrary after the mode routine whatever its outcome. The mode routines only
-        ' fill the global extents and MapName.
+        ' The mode routines only fill the global extents and MapName. They start from none, and
+        ' SaveToLibrary runs only when the routine left a northing range (none after an error).
+        NorthMax_mert = 0 : NorthMin_mert = 0 : North_max = 0 : North_min = 0
         If XYMapMode = 0 Then ByPoints()
         If XYMapMode = 1 Then ByCorners()
         If XYMapMode = 2 Then GeoTiff()
-        SaveToLibrary()
+        If NorthMax_mert > NorthMin_mert Then SaveToLibrary()
     End Sub
 
     Private Sub ByPoints()
@@ -378,6 +379,8 @@ L0:
     ''' </summary>
     Private Sub ByCorners()
         XYMapMode = 1
+        ' A box that does not convert lands in L0.
+        On Error GoTo L0
         NorthMax_mert = CSng(txtNorth1.Text)
         NorthMin_mert = CSng(txtNorth2.Text)
         ' A reversed or equal northing pair resets both extents to 0.
@@ -392,6 +395,11 @@ L0:
         EastingMin_mert = CSng(txtEast1.Text)
         EastingMax_mert = CSng(txtEast2.Text)
         MapName = txtName.Text
+        Exit Sub
+L0:
+        MsgBox("Wrong Input!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "GeoPointerX ®")
+        NorthMax_mert = 0
+        NorthMin_mert = 0
     End Sub
 
     Private Sub GeoTiff()
@@ -400,7 +408,7 @@ L0:
         ' FileGet reads a 4-byte Integer at 1-based position 5, the first-IFD offset field of a
         ' TIFF header, in little-endian order.
         OrigInt = 5
-        ' With no image chosen, the extents are left as they were and SaveToLibrary still runs.
+        ' With no image chosen, the extents stay empty and nothing is saved.
         If Not PicturePathMap = "" Then
             FileOpen(1, PicturePathMap, OpenMode.Binary)
             FileGet(1, RetInt, OrigInt)
@@ -515,6 +523,7 @@ L0:
         ' least IFD_start.
         If Tag_pos = 0 Then
             MsgBox("No GeoInfo available", MsgBoxStyle.Critical, "GeoPointerX ®")
+            FileClose(1)
             Exit Sub
         End If
         ' Within the 12-byte entry, the value count sits at +4 and the data offset at +8. The
@@ -572,6 +581,9 @@ L0:
         Next
         If Tag_pos = 0 Then
             MsgBox("No GeoInfo available", MsgBoxStyle.Critical, "GeoPointerX ®")
+            FileClose(1)
+            ' No extents: btnsave_Click then saves nothing.
+            North_max = 0
             Exit Sub
         End If
         FilePos1 = Tag_pos + 8
@@ -942,7 +954,8 @@ L0:
 
         ' The object images are named by number. Each name without ".png" is converted to Integer,
         ' so the numbers sort numerically; for example 1, 10, 2 becomes 0, 1, 2, 10.
-        For Each FileInFolder In subfolder.GetFiles()
+        ' Only the numbered images; other files (such as a thumbnail cache) are passed over.
+        For Each FileInFolder In subfolder.GetFiles("*.png")
             ObjEnd = ObjEnd + 1
             ReDim Preserve ImgNumber(ObjEnd)
             ImgNumber(ObjEnd) = FileInFolder.Name.Replace(".png", "")
@@ -1038,8 +1051,7 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' Renames the .htr file, then moves the report folder. Report_path must still point at the old
-    ''' folder, as set by the last open of a report.
+    ''' Renames the .htr file, then moves the report folder of the same name (OldFileName).
     ''' </summary>
     Private Sub RenameRaport()
         If Not Answ = "" Then
@@ -1050,7 +1062,7 @@ L0:
             Dim ReportNameOld As String = Answ.Replace(".htr", "")
             Dim PreviousPath As String
             Dim NewPath As String
-            PreviousPath = Report_path
+            PreviousPath = ProjectFolder & "\Reports\" & OldFileName.Replace(".htr", "")
             NewPath = ProjectFolder & "\Reports\" & ReportNameOld
             ' Copies and then deletes, so the old folder is removed only after the copy succeeded.
             My.Computer.FileSystem.CopyDirectory(PreviousPath, NewPath)
@@ -1170,7 +1182,7 @@ L0:
         If Not Answ = "" Then
             Report_path = ProjectFolder & "\Reports\" & SelectedRap
             OldName_Raport = SelectedRap.Replace(".htr", "")
-            If Not Answ.Contains(RapO) Then Answ = Answ & ".htm"
+            If Not Answ.Contains(RapO) Then Answ = Answ & ".htr"
             If System.IO.File.Exists(Answ) Then
                 Select Case MsgBox("The file name already exists, overwrite?", MsgBoxStyle.OkCancel, "GeoPointerX ®")
                     Case MsgBoxResult.Ok
@@ -1788,9 +1800,9 @@ L0:
                 ' A data set is the .sp file plus a .txt and a .csv of the same base name, and all
                 ' three are removed.
                 DirFile = SelectedSPnames.Replace(".sp", ".txt") ' .txt
-                Kill(DirFile)
+                If System.IO.File.Exists(DirFile) Then Kill(DirFile)
                 DirFile = SelectedSPnames.Replace(".sp", ".csv") 'csv
-                Kill(DirFile)
+                If System.IO.File.Exists(DirFile) Then Kill(DirFile)
                 treeFiles.Nodes.Clear()
                 StartNode()
                 Exit For

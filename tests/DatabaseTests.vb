@@ -36,7 +36,7 @@ Public Class DatabaseTests
         Using RecordTrack(3300)
             Ui.Run(Sub()
                        Main().DataGridToolStripMenuItem.PerformClick()
-                       Dim stored = Rows(ProjectGen.File_Path, "SELECT ID, XL, YL, Vel FROM GPRInf WHERE ID > 0 ORDER BY ID")
+                       Dim stored = Rows(ProjectGen.File_Path, "SELECT ID, XL, YL, Vel FROM GPRInf ORDER BY ID")
                        Assert.True(stored.Count >= 2)
                        Assert.Equal(stored.Count, Grid().Rows.Count)
                        For i As Integer = 0 To stored.Count - 1
@@ -56,6 +56,9 @@ Public Class DatabaseTests
         Using RecordTrack(3300)
             Ui.Run(Sub()
                        Main().DB_on.PerformClick()
+                       ' before any row is picked there is no note to edit
+                       SerialPortVB.My.MyProject.Forms.frmMain.AddNotesToolStripMenuItem.PerformClick()
+                       Assert.Empty(Dialogs)
                        Pick(1)
                        Dim id As Long = CLng(Grid().Rows(1).Cells("Nr").Value)
                        Respond = Notes("Tree stump")
@@ -135,6 +138,24 @@ Public Class DatabaseTests
                        Assert.True(Rows(ProjectGen.File_Path, "SELECT ID FROM GPRInf").Count >= 2)
                    End Sub)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub PointThatCannotBeStoredIsReportedAndItsIdKept()
+        OpenMain()
+        Using New Receiver(250)
+            Ui.Run(Sub()
+                       NewProject()
+                       Execute(ProjectGen.File_Path, "ALTER TABLE GPRInf RENAME TO Old")
+                       Main().GPS_off.PerformClick()
+                       Assert.True(WaitFor(Function() ProjectGen.GPSConnected AndAlso ProjectGen.NorthingX <> 0, 5000))
+                       Main().RUN.PerformClick()
+                       Pump(1300)
+                       Main().RUN.PerformClick()
+                       Assert.Equal(1, ProjectGen.DB_Index)
+                   End Sub)
+        End Using
+        Assert.Contains(Ui.Dialogs, Function(d) d.StartsWith("GeoPointerX ®:") AndAlso d.Contains("GPRInf"))
     End Sub
 
 End Class

@@ -62,7 +62,8 @@ Public Class GpsTests
                        Main().RUN.PerformClick()
                        Dim p = Points()
                        Assert.InRange(p.Count, 3, 4)
-                       Assert.Equal(Enumerable.Range(0, p.Count).Select(Function(i) CLng(i)), p.Select(Function(r) CLng(r(0))))
+                       ' a new database numbers its points from 1
+                       Assert.Equal(Enumerable.Range(1, p.Count).Select(Function(i) CLng(i)), p.Select(Function(r) CLng(r(0))))
                        ' north every second, on (nearly) the same easting
                        For i As Integer = 1 To p.Count - 1
                            Assert.True(CLng(p(i)(1)) > CLng(p(i - 1)(1)))

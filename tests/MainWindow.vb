@@ -57,6 +57,18 @@ Public Module MainWindow
     End Function
 
     ''' <summary>
+    ''' Runs a statement on one of the program's database files.
+    ''' </summary>
+    Public Sub Execute(ByVal file As String, ByVal sql As String)
+        Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & file.Replace("\", "/") & ";FailIfMissing=True")
+            con.Open()
+            Using cmd As New Mono.Data.Sqlite.SqliteCommand(sql, con)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Project ▸ Create New.
     ''' </summary>
     Public Sub NewProject()

@@ -25,13 +25,13 @@ Public Class MapTests
     ''' <summary>
     ''' Tools ▸ Add Map Library, choose the image and georeference it by its corners.
     ''' </summary>
-    Public Shared Sub AddToLibrary(ByVal name As String)
+    Public Shared Sub AddToLibrary(ByVal name As String, Optional ByVal north As String = Nothing)
         Main().AddMapLibraryToolStripMenuItem.PerformClick()
         Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
         tree.cmbXYMode.SelectedIndex = 1
         PickFile(Picture(name & ".png"))
         tree.btSelect.PerformClick()
-        tree.txtNorth1.Text = CStr(NorthMax)
+        tree.txtNorth1.Text = If(north, CStr(NorthMax))
         tree.txtEast1.Text = CStr(EastMin)
         tree.txtNorth2.Text = CStr(NorthMin)
         tree.txtEast2.Text = CStr(EastMax)
@@ -57,6 +57,12 @@ Public Class MapTests
                    Assert.Contains("tEXtNorMax6581500", info)
                    Assert.Contains("tEXtEastMin332500", info)
                    Assert.EndsWith("tEXtMapL", info)
+                   ' corners with an empty box, or reversed, save nothing
+                   For Each north In {" ", CStr(NorthMin - 100)}
+                       AddToLibrary("Bad", north)
+                   Next
+                   Assert.False(File.Exists(Path.Combine(data, "MapLibFolder", "Bad.png")))
+                   Assert.Equal(2, Dialogs.Where(Function(d) d.EndsWith("Wrong Input!")).Count())
 
                    Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
                    tree.cmbXYMode.SelectedIndex = 0
@@ -87,6 +93,17 @@ Public Class MapTests
                    Main().AddMapLibraryToolStripMenuItem.PerformClick()
                    Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
                    tree.cmbXYMode.SelectedIndex = 2
+                   ' a TIFF without geo tags is refused and nothing is saved
+                   Dim plain As String = Picture("Plain.tif")
+                   Using bmp As New Bitmap(plain)
+                       bmp.Save(plain & ".tif", Imaging.ImageFormat.Tiff)
+                   End Using
+                   PickFile(plain & ".tif")
+                   tree.btSelect.PerformClick()
+                   tree.txtName.Text = "Plain"
+                   tree.btnsave.PerformClick()
+                   Assert.False(File.Exists(Path.Combine(data, "MapLibFolder", "Plain.png")))
+                   Assert.Contains("GeoPointerX ®: No GeoInfo available", Dialogs)
                    ' 40 x 30 pixels of 50 m from 332500 E, 6581500 N (tests/data/geo.tif)
                    PickFile(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "geo.tif"))
                    tree.btSelect.PerformClick()
@@ -227,7 +244,8 @@ Public Class MapTests
                        Dim p As PointF = PixelOf(map.PictureBox1, CLng(points(1)(0)), CLng(points(1)(1)))
                        Mouse(map.PictureBox1, "MouseDown", CInt(p.X), CInt(p.Y), MouseButtons.Right)
                        map.DeleteObjToolStripMenuItem.PerformClick()
-                       Assert.Equal("N/A", CStr(Rows(ProjectGen.File_Path, "SELECT ObjectInd FROM GPRInf WHERE ID = 1")(0)(0)))
+                       Assert.Equal("N/A", CStr(Rows(ProjectGen.File_Path, "SELECT ObjectInd FROM GPRInf WHERE ID = 2")(0)(0)))
+                       Assert.DoesNotContain("SerialPortVB: No objects available", Ui.Dialogs)
                        Assert.Equal(Color.LightYellow.ToArgb(), shown(1))
                        Assert.Equal({colours(0), colours(2)}, {shown(0), shown(2)})
                    End Sub)

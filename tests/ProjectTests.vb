@@ -50,8 +50,21 @@ Public Class ProjectTests
                                  End Function
                        Main().SettingsToolStripMenuItem.PerformClick()
                    End Sub)
+            Assert.Contains("GeoPointerX ®: No GPS receiver available", Ui.Dialogs)
+            ' a test still running when the dialog closes ends with it: no verdict comes later
+            Ui.Run(Sub()
+                       Respond = Function(f)
+                                     Dim settings = TryCast(f, SerialPortVB.Start)
+                                     If settings Is Nothing Then Return False
+                                     settings.Button2.PerformClick()
+                                     settings.Button1.PerformClick()
+                                     Return True
+                                 End Function
+                       Main().SettingsToolStripMenuItem.PerformClick()
+                       Pump(4500)
+                   End Sub)
+            Assert.DoesNotContain("GeoPointerX ®: No GPS receiver available", Ui.Dialogs)
         End Using
-        Assert.Contains("GeoPointerX ®: No GPS receiver available", Ui.Dialogs)
     End Sub
 
     <Fact>
@@ -107,6 +120,8 @@ Public Class ProjectTests
         Dim data As String = OpenMain()
         Ui.Run(Sub()
                    NewProject()
+                   ' a trigger length never set takes its default
+                   ProjectGen.TrigerValue = 0
                    Respond = Function(f)
                                  Dim options = TryCast(f, SerialPortVB.FileOptions)
                                  If options Is Nothing Then Return False
@@ -119,6 +134,7 @@ Public Class ProjectTests
                                  Return True
                              End Function
                    Main().ProjectSettingsToolStripMenuItem.PerformClick()
+                   Assert.Equal(200, CInt(ProjectGen.TrigerValue))
                    Assert.True(SerialPortVB.My.MyProject.Forms.PictureShow.Visible)
                    For Each ini In {ProjectGen.FileINIDir.Replace("\", "/"), Path.Combine(data, "File.INI")}
                        Assert.Equal({"0", "25", "2", "2", "1"}, {"TimeMetr", "ByMeters", "LengthSyst", "VelSyst", "UsCamera"}.Select(Function(k) GetIni(ini, k)))

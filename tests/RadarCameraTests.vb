@@ -43,6 +43,9 @@ Public Class RadarCameraTests
                        Assert.NotEmpty(SerialPortVB.My.MyProject.Forms.frmTree.treeFiles.Nodes.Find("line1.sp", True))
 
                        Main().DataGridToolStripMenuItem.PerformClick()
+                       ' before any row is picked there is no marker to show
+                       SerialPortVB.My.MyProject.Forms.frmMain.ShowMarkerToolStripMenuItem.PerformClick()
+                       Assert.False(Application.OpenForms.OfType(Of SerialPortVB.dlgDZT).Any())
                        Dim grid = SerialPortVB.My.MyProject.Forms.frmMain.GPSDataGrid
                        ' point 2 shows marker 2, trace 400, in the last 500 traces of the .sp (100 to 599)
                        grid.Rows(1).Selected = True
@@ -54,6 +57,8 @@ Public Class RadarCameraTests
                        Assert.Equal(New Size(500, 64), bscan.picBscan.Image.Size)
                        Assert.Equal("Markers: 2", bscan.tsMarkers.Text)
                        Assert.Equal(100L, Field(bscan, "FirstScan"))
+                       ' the red line on the box pixel of trace 400, the 301st of the 500 stretched over it
+                       Assert.Equal(CSng(Math.Round(301 * bscan.picBscan.Width / 500)), CSng(Field(bscan, "Xdr")))
                        ' each trace from its first sample, the zeroed marker word: the middle of the palette
                        Dim pixels() As Byte = CType(Field(bscan, "ToBmpArray"), Byte())
                        Assert.All(Enumerable.Range(0, 500), Sub(t) Assert.Equal(127, pixels(t * 64)))
@@ -82,6 +87,8 @@ Public Class RadarCameraTests
                        Dim line2 As String = Path.Combine(Path.GetTempPath(), "spvb-dzt-" & Guid.NewGuid().ToString("N"), "line2.dzt")
                        Directory.CreateDirectory(Path.GetDirectoryName(line2))
                        File.WriteAllBytes(line2, dzt)
+                       ' the data file it replaces has lost its .txt
+                       File.Delete(Path.Combine(files, "line1.txt"))
                        PickFile(line2)
                        Answer = Function(d) If(d.Contains("already has data file"), "OK", "")
                        Main().AddDztFileToolStripMenuItem.PerformClick()

@@ -58,11 +58,74 @@ Public Class ReportTests
                        Dim lines() As String = File.ReadAllLines(csv)
                        Dim heads() As String = lines(0).Split(","c)
                        Dim stored = Rows(ProjectGen.File_Path, "SELECT ID, XL, YL, Dist FROM GPRInf WHERE ID = 1").Single()
+                       ' every stored point, the first one too
+                       Assert.Equal(Rows(ProjectGen.File_Path, "SELECT ID FROM GPRInf").Count + 1, lines.Length)
                        Dim cells() As String = lines.First(Function(l) l.StartsWith("1,")).Split(","c)
                        Assert.Equal(CStr(stored(1)), cells(Array.IndexOf(heads, "Northing")))
                        Assert.Equal(CStr(stored(2)), cells(Array.IndexOf(heads, "Easting")))
                        Assert.Equal(CStr(stored(3)), cells(Array.IndexOf(heads, "Distance")))
                        Assert.NotEmpty(SerialPortVB.My.MyProject.Forms.frmTree.treeFiles.Nodes.Find("CsvFile1.csv", True))
+                   End Sub)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Ticks only the named column boxes of an export dialog; with a range, Selected Records from
+    ''' and to its two texts, else All Records; and presses OK.
+    ''' </summary>
+    Private Shared Function Export(Of T As Form)(ByVal columns() As String, Optional ByVal range() As String = Nothing) As Func(Of Form, Boolean)
+        Return Function(f)
+                   If Not TypeOf f Is T Then Return False
+                   For Each box In AllControls(f).OfType(Of CheckBox)()
+                       box.Checked = columns.Contains(box.Text)
+                   Next
+                   AllControls(f).OfType(Of RadioButton).First(Function(r) r.Text = If(range Is Nothing, "All Records", "Selected Records")).Checked = True
+                   If range IsNot Nothing Then
+                       AllControls(f).OfType(Of TextBox).First(Function(b) b.Name = "TextBox1").Text = range(0)
+                       AllControls(f).OfType(Of TextBox).First(Function(b) b.Name = "TextBox2").Text = range(1)
+                   End If
+                   AllControls(f).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    <Fact>
+    Public Sub ExportsKeepTheirColumnsWithoutTheIdAndWriteNoRecordForAnEmptyRange()
+        Dim data As String = OpenMain()
+        Using RecordTrack(2300)
+            Ui.Run(Sub()
+                       Dim reports As String = Path.Combine(ProjectGen.ProjectFolder.Replace("\", "/"), "Reports")
+                       Dim first = Rows(ProjectGen.File_Path, "SELECT XL, YL FROM GPRInf WHERE ID = 1").Single()
+                       ' CSV without the ID: each line as many cells as the heading, under it
+                       Respond = Export(Of SerialPortVB.CreateCSV_File)({"Latitude", "Northing", "Easting"})
+                       Main().CsvFileFormatToolStripMenuItem.PerformClick()
+                       Dim lines() As String = File.ReadAllLines(Path.Combine(reports, "CsvFile1.csv"))
+                       Assert.Equal({"Latitude", "Easting", "Northing"}, lines(0).Split(","c))
+                       Assert.Equal({CStr(first(1)), CStr(first(0))}, lines(1).Split(","c).Skip(1))
+                       ' empty range boxes, and a range from above its end: the heading alone
+                       Respond = Export(Of SerialPortVB.CreateCSV_File)({"ID"}, {"", ""})
+                       Main().CsvFileFormatToolStripMenuItem.PerformClick()
+                       Assert.Equal({"ID"}, File.ReadAllLines(Path.Combine(reports, "CsvFile2.csv")))
+                       Respond = Export(Of SerialPortVB.CreateTextFile)({"ID", "Northing"}, {"3", "2"})
+                       Main().TextFileFormatToolStripMenuItem.PerformClick()
+                       Dim text() As String = File.ReadAllLines(Path.Combine(reports, "TextFile1.txt"))
+                       Assert.Equal("*****", text(1))
+                       Assert.StartsWith("Report created", text(2))
+
+                       ' the HTML table: the Easting box gives the easting under its heading, no ID cell
+                       ' without the ID box, and empty range boxes
+                       Main().DataGridToolStripMenuItem.PerformClick()
+                       Respond = Export(Of SerialPortVB.ReportTabel)({"Latitude", "Easting"})
+                       Main().DataTabelToolStripMenuItem.PerformClick()
+                       Dim html As String = File.ReadAllText(Path.Combine(data, "MyHTML", "HTMFile.htm"))
+                       Assert.Contains(">Easting<", html)
+                       Assert.DoesNotContain(">Northing<", html)
+                       Assert.Contains(">" & CStr(first(1)) & "<", html)
+                       Assert.DoesNotContain(">" & CStr(first(0)) & "<", html)
+                       Assert.DoesNotContain(">ID<", html)
+                       Respond = Export(Of SerialPortVB.ReportTabel)({"ID"}, {"", ""})
+                       Main().DataTabelToolStripMenuItem.PerformClick()
+                       Assert.Contains(">ID<", File.ReadAllText(Path.Combine(data, "MyHTML", "HTMFile.htm")))
                    End Sub)
         End Using
     End Sub
@@ -129,9 +192,19 @@ Public Class ReportTests
                                Assert.Equal(200, picture.Height)
                            End Using
                        Next
+                       Respond = ReportName("Post")
+                       SerialPortVB.My.MyProject.Forms.frmMain.CreateReportToolStripMenuItem.PerformClick()
                        Dim tree = SerialPortVB.My.MyProject.Forms.frmTree
                        tree.treeFiles.SelectedNode = tree.treeFiles.Nodes.Find("Gate.htr", True).Single()
                        tree.OpenRaportToolStripMenuItem.PerformClick()
+                       ' renaming the other report in the tree moves that report's folder
+                       Dim post As TreeNode = tree.treeFiles.Nodes.Find("Post.htr", True).Single()
+                       tree.treeFiles.SelectedNode = post
+                       tree.treeFiles.GetType().GetMethod("OnAfterLabelEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree.treeFiles, {New NodeLabelEditEventArgs(post, "Fence")})
+                       Dim reports As String = Path.GetDirectoryName(report)
+                       Assert.True(File.Exists(Path.Combine(reports, "Fence", "index.htm")))
+                       Assert.True(File.Exists(Path.Combine(reports, "Gate", "index.htm")))
+                       Assert.False(Directory.Exists(Path.Combine(reports, "Post")))
                    End Sub)
         End Using
         Assert.Equal(2, Viewed().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Count(Function(l) l.StartsWith("explorer.exe") AndAlso l.Contains("Gate")))
