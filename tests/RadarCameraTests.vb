@@ -157,6 +157,13 @@ Public Class RadarCameraTests
                        PickFile(marks)
                        Main().Add_Object.PerformClick()
                        Assert.Equal(Color.Yellow.ToArgb(), CType(ProjectGen.PictureObArray(1).Image, Bitmap).GetPixel(8, 8).ToArgb())
+                       ' a library whose second picture was deleted keeps the third in its own slot
+                       Dim gaps As String = Path.Combine(Path.GetDirectoryName(marks), "gaps.ogx")
+                       File.Copy(marks, gaps)
+                       Execute(gaps, "DELETE FROM ObjInf WHERE ID = 2")
+                       PickFile(gaps)
+                       Main().Add_Object.PerformClick()
+                       Assert.Equal(Color.Blue.ToArgb(), CType(ProjectGen.PictureObArray(2).Image, Bitmap).GetPixel(8, 8).ToArgb())
                    End Sub)
         End Using
     End Sub
