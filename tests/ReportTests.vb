@@ -18,15 +18,20 @@ Public Class ReportTests
     End Function
 
     ''' <summary>
-    ''' Ticks every column box of an export dialog, all records, and presses OK.
+    ''' Ticks the named column boxes of an export dialog (every box without names); with a range,
+    ''' Selected Records from and to its two texts, else All Records; and presses OK.
     ''' </summary>
-    Private Shared Function AllColumns(Of T As Form)() As Func(Of Form, Boolean)
+    Private Shared Function Export(Of T As Form)(Optional ByVal columns() As String = Nothing, Optional ByVal range() As String = Nothing) As Func(Of Form, Boolean)
         Return Function(f)
                    If Not TypeOf f Is T Then Return False
                    For Each box In AllControls(f).OfType(Of CheckBox)()
-                       box.Checked = True
+                       box.Checked = columns Is Nothing OrElse columns.Contains(box.Text)
                    Next
-                   AllControls(f).OfType(Of RadioButton).First(Function(r) r.Text = "All Records").Checked = True
+                   AllControls(f).OfType(Of RadioButton).First(Function(r) r.Text = If(range Is Nothing, "All Records", "Selected Records")).Checked = True
+                   If range IsNot Nothing Then
+                       AllControls(f).OfType(Of TextBox).First(Function(b) b.Name = "TextBox1").Text = range(0)
+                       AllControls(f).OfType(Of TextBox).First(Function(b) b.Name = "TextBox2").Text = range(1)
+                   End If
                    AllControls(f).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
                    Return True
                End Function
@@ -51,7 +56,7 @@ Public Class ReportTests
         Using RecordTrack(2300)
             Ui.Run(Sub()
                        Dim nextId As Integer = ProjectGen.DB_Index
-                       Respond = AllColumns(Of SerialPortVB.CreateCSV_File)()
+                       Respond = Export(Of SerialPortVB.CreateCSV_File)()
                        Main().CsvFileFormatToolStripMenuItem.PerformClick()
                        Assert.Equal(nextId, ProjectGen.DB_Index)
                        Dim csv As String = Path.Combine(ProjectGen.ProjectFolder.Replace("\", "/"), "Reports", "CsvFile1.csv")
@@ -68,26 +73,6 @@ Public Class ReportTests
                    End Sub)
         End Using
     End Sub
-
-    ''' <summary>
-    ''' Ticks only the named column boxes of an export dialog; with a range, Selected Records from
-    ''' and to its two texts, else All Records; and presses OK.
-    ''' </summary>
-    Private Shared Function Export(Of T As Form)(ByVal columns() As String, Optional ByVal range() As String = Nothing) As Func(Of Form, Boolean)
-        Return Function(f)
-                   If Not TypeOf f Is T Then Return False
-                   For Each box In AllControls(f).OfType(Of CheckBox)()
-                       box.Checked = columns.Contains(box.Text)
-                   Next
-                   AllControls(f).OfType(Of RadioButton).First(Function(r) r.Text = If(range Is Nothing, "All Records", "Selected Records")).Checked = True
-                   If range IsNot Nothing Then
-                       AllControls(f).OfType(Of TextBox).First(Function(b) b.Name = "TextBox1").Text = range(0)
-                       AllControls(f).OfType(Of TextBox).First(Function(b) b.Name = "TextBox2").Text = range(1)
-                   End If
-                   AllControls(f).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                   Return True
-               End Function
-    End Function
 
     <Fact>
     Public Sub ExportsKeepTheirColumnsWithoutTheIdAndWriteNoRecordForAnEmptyRange()
@@ -135,7 +120,7 @@ Public Class ReportTests
         OpenMain()
         Using RecordTrack(2300)
             Ui.Run(Sub()
-                       Respond = AllColumns(Of SerialPortVB.CreateTextFile)()
+                       Respond = Export(Of SerialPortVB.CreateTextFile)()
                        Main().TextFileFormatToolStripMenuItem.PerformClick()
                        Dim text As String = File.ReadAllText(Path.Combine(ProjectGen.ProjectFolder.Replace("\", "/"), "Reports", "TextFile1.txt"))
                        Dim stored = Rows(ProjectGen.File_Path, "SELECT XL FROM GPRInf WHERE ID = 1").Single()
@@ -154,7 +139,7 @@ Public Class ReportTests
         Using RecordTrack(2300)
             Ui.Run(Sub()
                        Main().DataGridToolStripMenuItem.PerformClick()
-                       Respond = AllColumns(Of SerialPortVB.ReportTabel)()
+                       Respond = Export(Of SerialPortVB.ReportTabel)()
                        Main().DataTabelToolStripMenuItem.PerformClick()
                        Assert.False(SerialPortVB.My.MyProject.Forms.ReportTabel.Visible)
                        Dim html As String = File.ReadAllText(Path.Combine(data, "MyHTML", "HTMFile.htm"))
