@@ -103,7 +103,7 @@ Public Class Form3
         Dim wLong As Long, hLong As Long
         Dim tempchunk(5) As Byte
         Dim startcheck As Integer, chunkname As String
-        Dim a As Long
+        Dim a As Long = 1
         startcheck = CInt(LOF(1) - 8)
         'Cerca a partire dalla fine il primo "NorMax del file"
         While startcheck >= 1
@@ -137,9 +137,9 @@ Public Class Form3
         'stesso procedimento di sopra
         startcheck = CInt(LOF(1) - 8)
         ' Each later search stops at a, which holds the value position of the last match that set
-        ' it. A key is found only if it lies at or after that position, so the text entries are
-        ' expected in file order NorMax, NorMin, EastMi, then the rest. A key that is not found
-        ' leaves its field empty.
+        ' it, or 1, the first record, before any match. A key is found only if it lies at or after
+        ' that position, so the text entries are expected in file order NorMax, NorMin, EastMi,
+        ' then the rest. A key that is not found leaves its field empty.
         While startcheck >= a
             chunkname = ""
             FileGet(1, tempchunk, startcheck)

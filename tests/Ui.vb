@@ -141,7 +141,8 @@ Public Module Ui
         Dim key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Volatile Environment")
         If installed Is Nothing Then
             installed = CStr(key.GetValue("APPDATA"))
-            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Volatile Environment").SetValue("APPDATA", installed)
+            ' xunit runs the tests in their own domain, which is unloaded before the process exits.
+            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Volatile Environment").SetValue("APPDATA", installed)
         End If
         Dim root As String = Path.Combine(Path.GetTempPath(), "spvb-" & Guid.NewGuid().ToString("N"))
         Dim source As String = Directory.GetDirectories(installed).Single(Function(d) File.Exists(Path.Combine(d, "GPS.INI")))
