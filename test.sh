@@ -12,9 +12,20 @@ if [ "$(id -u)" = 0 ] && command -v cupsd >/dev/null; then
 fi
 # The viewer stand-ins (stubs/viewers) answer the program's Notepad, explorer, iexplore and help.
 export PATH="$PWD/stubs/viewers:$PATH" MONO_HELP_VIEWER="$PWD/stubs/viewers/viewer"
-timeout 2400 xvfb-run -a -s "-screen 0 1280x1024x24" \
-  mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
-  tests/bin/Debug/net48/SerialPortVB.Tests.dll -noshadow "$@" | tee tests/bin/test-run.log
-rc=${PIPESTATUS[0]}
+# libgdiplus now and then aborts Mono while the finalizer thread frees a font. no-gdb-backtrace lets
+# the process end there (the crash report's fork would wait on the lock that free holds), mono itself
+# is timed out and killed should it hang, and a run that ends with no summary is run again, with the
+# APPDATA in Mono's registry that the crashed run could not put back.
+export MONO_DEBUG=no-gdb-backtrace MONO_CRASH_NOFILE=1
+reg="$HOME/.mono/registry/CurrentUser/volatile environment/values.xml"
+saved=$(cat "$reg")
+for attempt in 1 2 3; do
+  xvfb-run -a -s "-screen 0 1280x1024x24" timeout -k 30 1200 \
+    mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
+    tests/bin/Debug/net48/SerialPortVB.Tests.dll -noshadow "$@" | tee tests/bin/test-run.log
+  rc=${PIPESTATUS[0]}
+  printf '%s\n' "$saved" > "$reg"
+  grep -q "Total: " tests/bin/test-run.log && break
+done
 awk '/Total: /{gsub(",","");for(i=1;i<=NF;i++){if($i=="Total:")t=$(i+1);if($i=="Failed:")f=$(i+1);if($i=="Errors:")e=$(i+1)}} END{if(t!="")print t-f-e " passed, " f+e " failed"}' tests/bin/test-run.log
 exit $rc
