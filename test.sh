@@ -16,7 +16,7 @@ export PATH="$PWD/stubs/viewers:$PATH" MONO_HELP_VIEWER="$PWD/stubs/viewers/view
 # the process end there (the crash report's fork would wait on the lock that free holds), mono itself
 # is timed out and killed should it hang, and a run that ends with no summary is run again, with the
 # APPDATA in Mono's registry that the crashed run could not put back.
-export MONO_DEBUG=no-gdb-backtrace MONO_CRASH_NOFILE=1
+export MONO_DEBUG=no-gdb-backtrace
 reg="$HOME/.mono/registry/CurrentUser/volatile environment/values.xml"
 saved=$(cat "$reg")
 for attempt in 1 2 3; do
