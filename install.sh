@@ -15,7 +15,7 @@ dotnet restore src/SerialPortVB.vbproj
 [ -d tests ] && dotnet restore tests/SerialPortVB.Tests.vbproj
 
 # The program joins its folder name to APPDATA (StartAplicationX); take it from there.
-APPFOLDER=$(sed -n 's/.*MapLibDir = myValue & "\\\([^\\]*\)\\.*/\1/p' src/MDIParent1.3.vb)
+APPFOLDER=$(sed -n 's/.*MapLibDir = myValue & "\\\([^\\]*\)\\.*/\1/p' src/MDIParent1.StartAndSettings.vb)
 APPDATA_DIR=${APPDATA_DIR:-$HOME/AppData}
 DATA="$APPDATA_DIR/$APPFOLDER"
 mkdir -p "$DATA/MapLibFolder"
