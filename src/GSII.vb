@@ -497,15 +497,15 @@ End Sub
 
 Private Sub DZT2SP()
     If Sp_bits = 8 Then
-        Call Otta2SP()
+        Call Eight2SP()
     End If
     If Sp_bits = 16 Then
-        Call Sex2SP()
+        Call Sixteen2SP()
     End If
 
 End Sub
 
-Private Sub Otta2SP()
+Private Sub Eight2SP()
     Dim I As Long
     Dim MaxArray_size As Long = Sp_Samples - 1
     WSize = Sp_Samples - 1
@@ -517,10 +517,8 @@ Private Sub Otta2SP()
     Next I
 End Sub
 
-Private Sub Sex2SP()
-    Dim num1, num2 As Integer
+Private Sub Sixteen2SP()
     Dim j, I As Long
-    Dim num3 As Single
     Dim MaxArray_size As Long = Sp_Samples - 1
     WSize = (Sp_Samples * 2) - 1
     ReDim GeoDataArray(MaxArray_size)
@@ -528,12 +526,9 @@ Private Sub Sex2SP()
     j = 0
 
     For I = 0 To Array_size - 1 Step 2
-        num1 = DztDataArray(I)
-        num2 = DztDataArray(I + 1)
         ' Each pair is an unsigned little-endian 16-bit value shifted by 32768, so bytes 0 and 128
         ' give 0.
-        num3 = (DztDataArray(I) + (256.0F * DztDataArray(I + 1))) - 32768.0F
-        GeoDataArray(j) = num3
+        GeoDataArray(j) = (DztDataArray(I) + (256.0F * DztDataArray(I + 1))) - 32768.0F
         j = j + 1
     Next I
 End Sub

@@ -673,9 +673,9 @@ Errhand:
         Try
             Dim pos As GpsToolsNET.Position = objFix.Position
 
-            LatVal_do = pos.LatitudeRads * 180.0 / 3.14159265358979
+            LatVal_do = pos.LatitudeRads * 180.0 / PI
 
-            LonVal_do = pos.LongitudeRads * 180.0 / 3.14159265358979
+            LonVal_do = pos.LongitudeRads * 180.0 / PI
 
             GPSTime = CType(objFix.UTC, String)
             LatVal = Format(LatVal_do, "##.0000000")

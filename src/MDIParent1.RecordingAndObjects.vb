@@ -12,16 +12,16 @@ Partial Public Class MDIParent1
 
         ' If VelSyst is neither 1 nor 2, tempSpeed stays 0 and the gauge shows 0.
         If VelSyst = 1 Then
-            tempSpeed = objMove.Speed(2)
+            tempSpeed = objMove.Speed(GPS_KM_PER_HOUR)
             ' Dividing by 3.6 turns km/h into m/s: 36 gives 10.
             VelMetrSec = tempSpeed / 3.6 ' m/s
         End If
 
         If VelSyst = 2 Then
-            tempSpeed = objMove.Speed(3)
+            tempSpeed = objMove.Speed(GPS_MILES_PER_HOUR)
         End If
-        ' velosity always comes from Speed(2), whatever VelSyst is.
-        velosity = objMove.Speed(2) / 3.6
+        ' velosity always comes from Speed(GPS_KM_PER_HOUR), whatever VelSyst is.
+        velosity = objMove.Speed(GPS_KM_PER_HOUR) / 3.6
 
         ' The interval is set again on every movement event, so a changed EventIntervalN takes
         ' effect on the next event.
